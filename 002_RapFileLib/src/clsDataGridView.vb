@@ -1,0 +1,123 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Runtime.CompilerServices
+Imports System.Runtime.InteropServices
+
+''' <summary>
+''' Sets up and fills a grid of at least six columns. Column 0 holds a 1-based row number and
+''' columns 1 to 5 hold the caller's data.
+''' </summary>
+Public Class clsDataGridView
+
+    Public Sub Init_DataGridView(ByVal DataGridView1 As DataGridView)
+
+        Dim DataColumn1 As DataGridViewColumn
+
+        DataGridView1.Rows.Clear()
+        System.Windows.Forms.Application.DoEvents()
+
+        ' This needs a row at index 0 after the clear. Only the new-row placeholder can supply it,
+        ' and that row exists only while AllowUserToAddRows is True, which is turned off below.
+        ' Without it this line throws outside any handler.
+        DataColumn1 = DataGridView1(0, 0).OwningColumn
+        Dim SortOrder As System.ComponentModel.ListSortDirection = System.ComponentModel.ListSortDirection.Ascending
+
+        ' Checks Whether the specified Column is Sorted or not.
+        If DataGridView1.SortedColumn IsNot Nothing AndAlso DataGridView1.SortedColumn.Equals(DataColumn1) Then
+            SortOrder = System.ComponentModel.ListSortDirection.Ascending
+        End If
+        DataGridView1.Sort(DataColumn1, SortOrder)
+
+        DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
+        DataGridView1.MultiSelect = False
+        DataGridView1.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        DataGridView1.ReadOnly = True
+        DataGridView1.AllowUserToAddRows = False
+        DataGridView1.RowHeadersVisible = False
+
+        For Each Column As DataGridViewColumn In DataGridView1.Columns
+            ' Header clicks no longer re-sort, so rows stay in the order they were added.
+            Column.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+
+        ' Any failure here is ignored. If setting the current cell throws, the second clear is
+        ' skipped.
+        Try
+            DataGridView1.CurrentCell = DataGridView1.Item(1, 0)
+            DataGridView1.Rows.Clear()
+        Catch ex As Exception
+        End Try
+
+    End Sub
+
+    Public Sub Add_DataGridView1(ByVal DataGridView1 As DataGridView, ByVal aForColor As Color, ByVal aData1 As String, ByVal aData2 As String, ByVal aData3 As String, ByVal aData4 As String, ByVal aData5 As String)
+
+        Dim cRaowCnt As Integer
+
+        ' Read before Rows.Add, this is the index the new row gets, because the placeholder row is
+        ' off. With 3 rows present, the new row is index 3 and column 0 shows "4".
+        cRaowCnt = DataGridView1.Rows.Count()
+
+        Try
+
+            ' The row exists before its cells are filled. An exception below, such as a Nothing
+            ' argument, leaves a partly filled row that the empty Catch hides.
+            DataGridView1.Rows.Add()
+
+            DataGridView1.Item(0, cRaowCnt).Value = CStr(cRaowCnt + 1).Trim()
+            DataGridView1.Item(1, cRaowCnt).Value = aData1.Trim()
+            DataGridView1.Item(2, cRaowCnt).Value = aData2.Trim()
+            DataGridView1.Item(3, cRaowCnt).Value = aData3.Trim()
+            DataGridView1.Item(4, cRaowCnt).Value = aData4.Trim()
+            DataGridView1.Item(5, cRaowCnt).Value = aData5.Trim()
+
+            DataGridView1.Item(0, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(1, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(2, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(3, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(4, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(5, cRaowCnt).Style.SelectionForeColor = aForColor
+
+            ' With full-row select, making this cell current selects the new row, so its selection
+            ' colour shows.
+            DataGridView1.CurrentCell = DataGridView1.Item(1, cRaowCnt)
+
+            DataGridView1.Refresh()
+
+        Catch ex As Exception
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' aRaowCnt is a zero-based row index, and column 0 is rewritten as aRaowCnt + 1. An
+    ''' out-of-range index throws before any cell changes, and the exception is swallowed.
+    ''' </summary>
+    Public Sub Chg_DataGridView1(ByVal DataGridView1 As DataGridView, ByVal aRaowCnt As Integer, ByVal aForColor As Color, ByVal aData1 As String, ByVal aData2 As String, ByVal aData3 As String, ByVal aData4 As String, ByVal aData5 As String)
+
+        Try
+
+            DataGridView1.Item(0, aRaowCnt).Value = CStr(aRaowCnt + 1).Trim()
+            DataGridView1.Item(1, aRaowCnt).Value = aData1.Trim()
+            DataGridView1.Item(2, aRaowCnt).Value = aData2.Trim()
+            DataGridView1.Item(3, aRaowCnt).Value = aData3.Trim()
+            DataGridView1.Item(4, aRaowCnt).Value = aData4.Trim()
+            DataGridView1.Item(5, aRaowCnt).Value = aData5.Trim()
+
+            DataGridView1.Item(0, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(1, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(2, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(3, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(4, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(5, aRaowCnt).Style.SelectionForeColor = aForColor
+
+            DataGridView1.CurrentCell = DataGridView1.Item(1, aRaowCnt)
+
+            DataGridView1.Refresh()
+
+        Catch ex As Exception
+        End Try
+
+    End Sub
+
+End Class
