@@ -154,7 +154,7 @@ namespace GribCmd
         {
             String conlPath;
 
-            conlPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\\VELMORA" + "\\" + clsComParameter.gAppName_String;
+            conlPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\\MISSION" + "\\" + clsComParameter.gAppName_String;
             if (System.IO.Directory.Exists(conlPath) == false)
             {
                 System.IO.Directory.CreateDirectory(conlPath);
