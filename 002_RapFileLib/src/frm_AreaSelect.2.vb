@@ -55,7 +55,7 @@ Partial Public Class frm_AreaSelect
         lblMsg03.Text = String.Format("1日分の処理時間は00秒です。")
         Application.DoEvents()
 
-        gJapan2World = chkJapan2World.Checked
+        clsRapFile.gJapan2World = chkJapan2World.Checked
         pSavePath = txtDir2.Text.Trim
 
         GroupBox3.Enabled = False
@@ -107,20 +107,20 @@ Partial Public Class frm_AreaSelect
         End Try
 
         DEF_OUTPUT_DIR = txtDir2.Text.Trim
-        gOutPut_Type = cmbOutType.SelectedIndex
+        clsRapFile.gOutPut_Type = cmbOutType.SelectedIndex
 
         ' Mesh spacing is read only for output type 2. Text that is not an integer falls back to
         ' 80.
-        If gOutPut_Type = 2 Then
+        If clsRapFile.gOutPut_Type = 2 Then
             Try
-                gDIdoCnt = CType(txtDIdo.Text, Integer)
+                clsRapFile.gDIdoCnt = CType(txtDIdo.Text, Integer)
             Catch ex As Exception
-                gDIdoCnt = 80
+                clsRapFile.gDIdoCnt = 80
             End Try
             Try
-                gDKeidoCnt = CType(txtDKeido.Text, Integer)
+                clsRapFile.gDKeidoCnt = CType(txtDKeido.Text, Integer)
             Catch ex As Exception
-                gDKeidoCnt = 80
+                clsRapFile.gDKeidoCnt = 80
             End Try
         End If
 
@@ -217,20 +217,20 @@ Partial Public Class frm_AreaSelect
         ' gIdo_Cnt 5 give an end of 20 + 0.5 * 4 = 22.
         If pIdoSt = -9999 Then
 
-            pIdoSt = gIdo_STart
+            pIdoSt = clsRapFile.gIdo_STart
 
         End If
         If pIdoEd = -9999 Then
-            pIdoEd = gIdo_STart + gIdo_Dt * (gIdo_Cnt - 1)
+            pIdoEd = clsRapFile.gIdo_STart + clsRapFile.gIdo_Dt * (clsRapFile.gIdo_Cnt - 1)
 
         End If
         If pKeidoSt = -9999 Then
 
-            pKeidoSt = gKeido_STart
+            pKeidoSt = clsRapFile.gKeido_STart
 
         End If
         If pKeidoEd = -9999 Then
-            pKeidoEd = gKeido_STart + gKeido_Dt * (gKeido_Cnt - 1)
+            pKeidoEd = clsRapFile.gKeido_STart + clsRapFile.gKeido_Dt * (clsRapFile.gKeido_Cnt - 1)
 
         End If
 
@@ -355,7 +355,7 @@ Partial Public Class frm_AreaSelect
         Dim pLineMaxData As Integer = 0
         Dim gRapOutput_Type As Integer
 
-        gRapOutput_Type = gOutPut_Type
+        gRapOutput_Type = clsRapFile.gOutPut_Type
         pRap_Wk_file = ComParam.Get_UserPath() & "\RAP_Temp.CSV"
 
 
@@ -384,7 +384,7 @@ Partial Public Class frm_AreaSelect
         ' day. For example, characters 1-7 of "2021A05" give 2021/10/05. CSV names start with
         ' yyyyMMdd. Names must have at least 8 characters.
         For i = 0 To pRAP_FilesCnt - 1
-            pVal_Names = Get_File_Name_Without(pRAP_Files(i))
+            pVal_Names = clsRapFile.Get_File_Name_Without(pRAP_Files(i))
 
             ' IndexOf > 0 matches the extension anywhere after the first character, and only as
             ' all-lower or all-upper case.
@@ -445,7 +445,7 @@ Partial Public Class frm_AreaSelect
         End If
         '終了年月日の月日をチェックする=========================================================
         For i = 0 To pRAP_FilesCnt - 1
-            pVal_Names = Get_File_Name_Without(pRAP_Files(i))
+            pVal_Names = clsRapFile.Get_File_Name_Without(pRAP_Files(i))
 
             If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
 
@@ -507,15 +507,15 @@ Partial Public Class frm_AreaSelect
 
         If gRapOutput_Type = 3 Then
             ' The mesh table is built only for output type 3, before any file is converted.
-            Call Make_IdoKeido_Mesh()
+            Call clsRapFile.Make_IdoKeido_Mesh()
         End If
         toolLblMsg1.Text = "抽出変換開始中．．．．"
         If gSAVE_DirCSV_KillFlag = True Then
 
             lblMsg03.Text = "変換先ディレクトリのファイル(csv)削除中."
-            Call Delete_FileAll(pSavePath, "*.CSV")
+            Call clsCommon.Delete_FileAll(pSavePath, "*.CSV")
 
-            Call Delete_FileAll(pSavePath & "\" & cmbSt1.Text.Trim, "*.CSV")
+            Call clsCommon.Delete_FileAll(pSavePath & "\" & cmbSt1.Text.Trim, "*.CSV")
             GC.Collect()
         End If
         lblMsg03.Text = ""
@@ -544,7 +544,7 @@ Partial Public Class frm_AreaSelect
             If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
                 ' A RAP file can hold several time slices, and each slice is converted separately.
                 ' A CSV file counts as one.
-                pLineMaxData = Get_TimeIndex_MaxCount(pRAP_Files(i))
+                pLineMaxData = clsRapFile.Get_TimeIndex_MaxCount(pRAP_Files(i))
             ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
                 pLineMaxData = 1
             End If
@@ -554,10 +554,10 @@ Partial Public Class frm_AreaSelect
                 For pFileCurent = 0 To pLineMaxData - 1
                     pTime_Start2 = Date.Now
 
-                    pFileNamex = Get_File_Name_Without(pRAP_Files(i)) & ".CSV"
-                    gOKINAWA_FLAG = 0
+                    pFileNamex = clsRapFile.Get_File_Name_Without(pRAP_Files(i)) & ".CSV"
+                    clsRapFile.gOKINAWA_FLAG = 0
                     If pFileNamex.Substring(0, 1) = "O" Then
-                        gOKINAWA_FLAG = 1
+                        clsRapFile.gOKINAWA_FLAG = 1
                     End If
                     toolLblMsg1.Text = pFileNamex & " (" & pFileCurent.ToString & ") 抽出中．．．．"
                     Application.DoEvents()
@@ -571,7 +571,7 @@ Partial Public Class frm_AreaSelect
 
                     If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
 
-                        pRtn = Read_RAP_DataFile(pRAP_Files(i), pRap_Wk_file, pFileCurent, 0)
+                        pRtn = clsRapFile.Read_RAP_DataFile(pRAP_Files(i), pRap_Wk_file, pFileCurent, 0)
                         If pRtn < 0 Then
                             MessageBox.Show(".RAPファイルが見つかりません。", "RAPファイル読み込み処理", _
                                        MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -581,12 +581,12 @@ Partial Public Class frm_AreaSelect
                             ' next day's check asks whether to stop.
                             Exit For
                         End If
-                        lblMsg01.Text = "[" & gRAP_DateTime & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
+                        lblMsg01.Text = "[" & clsRapFile.gRAP_DateTime & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
                         Application.DoEvents()
                         Out_Puts_Files = pRap_Wk_file.Trim
                     ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
 
-                        lblMsg01.Text = "[" & Get_File_Name(pRap_Wk_file) & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
+                        lblMsg01.Text = "[" & clsRapFile.Get_File_Name(pRap_Wk_file) & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
 
 
                         toolLblMsg1.Text = pFileNamex & " 雨量データ 読み込み中．．．．"
@@ -594,7 +594,7 @@ Partial Public Class frm_AreaSelect
                         Out_Puts_Files = ""
                         pRap_Wk_file = pRAP_Files(i).Trim
                         Application.DoEvents()
-                        pRtn = FileRead_RAP_Data(pRap_Wk_file, 0)
+                        pRtn = clsRapFile.FileRead_RAP_Data(pRap_Wk_file, 0)
                         If pRtn < 0 Then
                             MessageBox.Show("RAP.CSVファイルが見つかりません。", "CSVファイル読み込み処理", _
                                        MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -606,7 +606,7 @@ Partial Public Class frm_AreaSelect
 
                     If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
 
-                        pRtn = Auto_CSVFile_ReName(pRap_Wk_file)
+                        pRtn = clsRapFile.Auto_CSVFile_ReName(pRap_Wk_file)
 
                     ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
 
@@ -616,7 +616,7 @@ Partial Public Class frm_AreaSelect
                     End If
                     ' Skipping to saki1 bypasses extraction and the move or delete, so the work
                     ' file stays in place.
-                    If pCouns = 0 And gOutPut_Type = 0 Then
+                    If pCouns = 0 And clsRapFile.gOutPut_Type = 0 Then
                         GoTo saki1
 
                     End If
@@ -624,20 +624,20 @@ Partial Public Class frm_AreaSelect
                     If i = pPos_Start And pFileCurent = 0 Then
                         If pIdoSt = -9999 Then
 
-                            pIdoSt = gIdo_STart
+                            pIdoSt = clsRapFile.gIdo_STart
 
                         End If
                         If pIdoEd = -9999 Then
-                            pIdoEd = gIdo_STart + gIdo_Dt * (gIdo_Cnt - 1)
+                            pIdoEd = clsRapFile.gIdo_STart + clsRapFile.gIdo_Dt * (clsRapFile.gIdo_Cnt - 1)
 
                         End If
                         If pKeidoSt = -9999 Then
 
-                            pKeidoSt = gKeido_STart
+                            pKeidoSt = clsRapFile.gKeido_STart
 
                         End If
                         If pKeidoEd = -9999 Then
-                            pKeidoEd = gKeido_STart + gKeido_Dt * (gKeido_Cnt - 1)
+                            pKeidoEd = clsRapFile.gKeido_STart + clsRapFile.gKeido_Dt * (clsRapFile.gKeido_Cnt - 1)
 
                         End If
                         Application.DoEvents()
@@ -659,27 +659,27 @@ Partial Public Class frm_AreaSelect
                     ' pSaveDir through unchanged.
                     If gRapOutput_Type = 0 Then
 
-                        Call Get_Aria_RainData0(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData0(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     ElseIf (gRapOutput_Type = 1 And pSaveDir = "0") Then
 
-                        Call Get_Aria_RainData1A(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1A(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     ElseIf (gRapOutput_Type = 1 And pSaveDir = "1") Then
 
-                        Call Get_Aria_RainData1B(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1B(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     ElseIf (gRapOutput_Type = 1 And pSaveDir = "2") Then
 
-                        Call Get_Aria_RainData1C(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1C(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     ElseIf gRapOutput_Type = 2 Then
 
-                        Call Get_Aria_RainData2(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData2(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     ElseIf gRapOutput_Type = 3 Then
 
-                        Call Get_Aria_RainData3(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData3(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
 
                     End If
 
@@ -687,7 +687,7 @@ Partial Public Class frm_AreaSelect
                     ' deleted. A failure of either is ignored so the loop continues.
                     Try
                         If chkDelFlag.Checked = True Then
-                            Move_File_Data(pRap_Wk_file)
+                            clsRapFile.Move_File_Data(pRap_Wk_file)
                             Application.DoEvents()
                         Else
                             System.IO.File.Delete(pRap_Wk_file)
@@ -733,7 +733,7 @@ saki1:
         mojix = 0
         Dim pEnd_Time As Integer = pPos_End - pPos_Start + 1
         ' The same condition as the per-slice skip: no parsed coordinate with output type 0.
-        If pCouns = 0 And gOutPut_Type = 0 Then
+        If pCouns = 0 And clsRapFile.gOutPut_Type = 0 Then
             GoTo saki2
 
         End If
@@ -741,20 +741,20 @@ saki1:
         If i = pPos_Start Then
             If pIdoSt = -9999 Then
 
-                pIdoSt = gIdo_STart
+                pIdoSt = clsRapFile.gIdo_STart
 
             End If
             If pIdoEd = -9999 Then
-                pIdoEd = gIdo_XYData(gIdo_Cnt - 1)
+                pIdoEd = clsRapFile.gIdo_XYData(clsRapFile.gIdo_Cnt - 1)
 
             End If
             If pKeidoSt = -9999 Then
 
-                pKeidoSt = gKeido_STart
+                pKeidoSt = clsRapFile.gKeido_STart
 
             End If
             If pKeidoEd = -9999 Then
-                pKeidoEd = gKeido_XYData(gKeido_Cnt - 1)
+                pKeidoEd = clsRapFile.gKeido_XYData(clsRapFile.gKeido_Cnt - 1)
 
             End If
             Application.DoEvents()
@@ -775,7 +775,7 @@ saki1:
 
         ElseIf (gRapOutput_Type = 1 And pSaveDir2 = "0") Then
 
-            Call Get_Aria_RainData1A_TIME(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir2)
+            Call clsRapFile.Get_Aria_RainData1A_TIME(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir2)
 
         End If
 

@@ -195,7 +195,7 @@ Partial Public Class frm_AreaSelect
             ' value below it, so it only works when gIdo_XYData runs from high to low. If the
             ' first value is already below the start, Ist stays 0.
             For i = 0 To clsRapFile.gIdo_Cnt - 1
-                If clsRapFile.gIdo_XYData.Item(i) >= aIdo_Start Then
+                If clsRapFile.gIdo_XYData(i) >= aIdo_Start Then
                     Ist = i
                 Else
                     Exit For
@@ -206,7 +206,7 @@ Partial Public Class frm_AreaSelect
             For i = 0 To clsRapFile.gIdo_Cnt - 1
                 ' The 1e-9 slack lets an end value equal to a grid latitude still match despite
                 ' floating-point rounding.
-                If clsRapFile.gIdo_XYData.Item(i) >= (aIdo_End - 0.000000001) Then
+                If clsRapFile.gIdo_XYData(i) >= (aIdo_End - 0.000000001) Then
                     Ied = i
                 Else
                     Exit For
@@ -217,7 +217,7 @@ Partial Public Class frm_AreaSelect
             ' Longitudes are scanned the other way: this assumes gKeido_XYData runs from low to
             ' high and keeps the last index at or below the start.
             For i = 0 To clsRapFile.gKeido_Cnt - 1
-                If clsRapFile.gKeido_XYData.Item(i) <= aKeido_Start Then
+                If clsRapFile.gKeido_XYData(i) <= aKeido_Start Then
                     Kst = i
                 Else
                     Exit For
@@ -229,7 +229,7 @@ Partial Public Class frm_AreaSelect
 
                 ' The 1e-9 slack here is added, not subtracted, because the comparison is at or
                 ' below.
-                If clsRapFile.gKeido_XYData.Item(i) <= (aKeido_End + 0.000000001) Then
+                If clsRapFile.gKeido_XYData(i) <= (aKeido_End + 0.000000001) Then
                     Ked = i
                 Else
                     Exit For

@@ -59,6 +59,10 @@ Partial Public Class frm_AreaSelect
 
     Private pSelectedPath As String        '変更後 HDD
     Private pSubFileName As String        'ファイル名
+    Private pRAP_Files() As String        '変換ファイル一覧
+    Private pRAP_FilesCnt As Long         '変換ファイル数
+    Private pSavePath As String           '出力先
+    Private pRtn As Integer
 
 
     Private Sub frm_AreaSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
