@@ -7,5 +7,5 @@ gcc -O2 -Wall -shared -fPIC -o app/RapFileLib2.dll stubs/RapFileLib2/RapFileLib2
 for p in 001_GribCmd/src/GribCmd/GribCmd.csproj 002_RapFileLib/src/RapFileLib.vbproj; do dotnet build -nologo -v q "$p"; done
 if [ "${1:-}" = test ]; then
   # One project at a time: the tests share the per-user folder, as the programs do.
-  for t in tests/*/*.??proj; do dotnet test -nologo "$t"; done
+  for t in tests/*/*.??proj; do timeout 20m dotnet test -nologo "$t"; done
 fi

@@ -184,7 +184,8 @@ Public Class RapFileControl
             ' arguments. It must be installed there.
             Dim vExeFileName As String = Me.Get_UserPath() + "\R5000U.exe"
 
-            Dim p As Process = Process.Start(vExeFileName)
+            ' The platform's separator lets the decoder find RapFileLib2.dll beside itself.
+            Dim p As Process = Process.Start(vExeFileName.Replace("\"c, Path.DirectorySeparatorChar))
 
             ' Blocks the UI thread until the decoder exits. The DoEvents calls around it let the
             ' form repaint before and after the wait.
