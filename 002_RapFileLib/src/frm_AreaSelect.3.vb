@@ -3,10 +3,10 @@ Partial Public Class frm_AreaSelect
 
 #Region "Main Routine"
 
-    Dim clsRapFile      As RapFileControl
-    Dim clsCommon       As clsComParameter
+    Dim clsRapFile      As New RapFileControl
+    Dim clsCommon       As New clsComParameter
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAllArea.CheckedChanged
         If chkAllArea.Checked = True Then
             ' "*" in all four fields stands for the whole area. Unchecking the box restores the
             ' values from pIdoSt and the related fields.
@@ -29,7 +29,7 @@ Partial Public Class frm_AreaSelect
         Application.DoEvents()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim INI_AutoFlag$ = ""
         Dim INI_Quality$ = ""
         Dim INI_ResultFormat$ = ""
@@ -59,7 +59,7 @@ Partial Public Class frm_AreaSelect
 
         Me.Close()
     End Sub
-    Private Sub cmbOutType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbOutType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOutType.SelectedIndexChanged
         If cmbOutType.SelectedIndex = 0 Then 'DataBase
             txtDIdo.Visible = False
             txtDKeido.Visible = False
@@ -168,7 +168,7 @@ Partial Public Class frm_AreaSelect
         End If
     End Sub
 
-    Private Sub txtSubFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtSubFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSubFile.SelectedIndexChanged
         ' Only "RAP" and "CSV" change the checkboxes. Any other text leaves them as they are.
         If txtSubFile.Text.Trim = "RAP" Then
             chkJapan2World.Visible = True
@@ -252,7 +252,7 @@ Partial Public Class frm_AreaSelect
     End Sub
 
 
-    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frmChk As Form = New frm_IdoKeido
         ' The current range is handed to frm_IdoKeido through globals, and the edited range comes
         ' back the same way.
@@ -280,7 +280,7 @@ Partial Public Class frm_AreaSelect
         End If
     End Sub
 
-    Private Sub cmbSt1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbSt1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSt1.SelectedIndexChanged
         Try
             toolLblMsg1.Text = ""
             ' The check uses the month and day already shown. A non-numeric entry makes CInt
@@ -303,7 +303,7 @@ Partial Public Class frm_AreaSelect
         End Try
     End Sub
 
-    Private Sub cmbSt2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbSt2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSt2.SelectedIndexChanged
         Dim aryimask As Integer
         Try
             toolLblMsg1.Text = ""
@@ -323,7 +323,7 @@ Partial Public Class frm_AreaSelect
             cmbSt3.Focus()
         End Try
     End Sub
-    Private Sub cmbSt3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbSt3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSt3.SelectedIndexChanged
         Try
             toolLblMsg1.Text = ""
             If clsCommon.IsDate(CInt(cmbSt1.Text), CInt(cmbSt2.Text), CInt(cmbSt3.Text)) = False Then
@@ -336,7 +336,7 @@ Partial Public Class frm_AreaSelect
         End Try
     End Sub
 
-    Private Sub cmbEd1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbEd1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbEd1.SelectedIndexChanged
         Try
             toolLblMsg1.Text = ""
             If clsCommon.IsDate(CInt(cmbEd1.Text), CInt(cmbEd2.Text), CInt(cmbEd3.Text)) = False Then
@@ -350,7 +350,7 @@ Partial Public Class frm_AreaSelect
     End Sub
 
 
-    Private Sub chkStop_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkStop_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStop.CheckedChanged
         If chkStop.Checked = True Then
             lblMsg03.ForeColor = Color.Red
             lblMsg03.Text = "抽出変換を中止します。"
@@ -367,7 +367,7 @@ Partial Public Class frm_AreaSelect
 
 
     End Sub
-    Private Sub chkSaveNoDir_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSaveNoDir_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveNoDir.CheckedChanged
         ' Together, these three handlers keep at most one save option checked. Unchecking the
         ' others fires their handlers, but those act only when checked, so the handlers do not
         ' loop.
@@ -383,7 +383,7 @@ Partial Public Class frm_AreaSelect
 
         End If
     End Sub
-    Private Sub chkSaveKeidoDir_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSaveKeidoDir_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveKeidoDir.CheckedChanged
         If chkSaveKeidoDir.Checked = True Then
             chkSaveIdoDir.Checked = False
             chkSaveNoDir.Checked = False

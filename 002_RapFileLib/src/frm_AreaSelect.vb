@@ -54,18 +54,18 @@ Partial Public Class frm_AreaSelect
     '////////////////////////////////////////////////////////////////
 
 
-    Private IniFile As clsCreateIniFile
-    Private SirialNumber As SirialNumbers.clsSirialNumbers
+    Private IniFile As New clsCreateIniFile
+    Private SirialNumber As New SirialNumbers.clsSirialNumbers
 
     Private pSelectedPath As String        '変更後 HDD
-    Private pSubFileName As String        'ファイル名
+    Private pSubFileName As String = ""   'ファイル名
     Private pRAP_Files() As String        '変換ファイル一覧
     Private pRAP_FilesCnt As Long         '変換ファイル数
     Private pSavePath As String           '出力先
     Private pRtn As Integer
 
 
-    Private Sub frm_AreaSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frm_AreaSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim Ret As Integer
         '// 製造番号(シリアル番号)記録ファイルの読み込み
@@ -398,6 +398,94 @@ Partial Public Class frm_AreaSelect
         GroupBox4.Enabled = False
 
         Me.btnGo.Enabled = False
+    End Sub
+
+    ' ***************************************************************
+    '   変換元の指定 「...」
+    ' ***************************************************************
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim vExt As String = txtSubFile.Text.Trim
+        Dim vFiles() As String = Nothing
+        Dim vCnt As Long = 0
+
+        If gVersion_Demo = True Then
+            ' お試し版は1ファイルのみ
+            Dim typOFD As New OpenFileDialog
+            typOFD.Filter = vExt & "ファイル(*." & vExt & ")|*." & vExt & "|すべてのファイル(*.*)|*.*"
+            typOFD.Title = "開くファイルを選択してください"
+            typOFD.RestoreDirectory = True
+            typOFD.CheckFileExists = True
+            If typOFD.ShowDialog() <> DialogResult.OK Then Exit Sub
+            txtDir.Text = typOFD.FileName
+            vFiles = New String() {typOFD.FileName}
+            vCnt = 1
+        Else
+            Dim vPath As String = pSelectedPath
+            Dim vFolders() As String = Nothing
+            Dim vFolderCnt As Long = 0
+            ComParam.SelectFolderBrowserDialog(Me, vPath)
+            If vPath.Trim = "" Then Exit Sub
+            txtDir.Text = vPath
+            pSelectedPath = vPath
+            clsRapFile.RAP_GetAllFiles(vPath, "*." & vExt, vFiles, vCnt)
+            clsRapFile.RAP_GetSubfolders(vPath, vFolders, vFolderCnt)
+            For i As Integer = 0 To CInt(vFolderCnt) - 1
+                clsRapFile.RAP_GetAllFiles(vFolders(i), "*." & vExt, vFiles, vCnt)
+            Next
+        End If
+        Load_RAP_Files(vFiles, vCnt)
+    End Sub
+
+    ' 変換ファイルの期間と先頭ファイルの格子範囲を読み込み、抽出条件の入力を可能にする
+    Public Sub Load_RAP_Files(ByVal aFiles() As String, ByVal aCnt As Long)
+        pRAP_Files = aFiles
+        pRAP_FilesCnt = aCnt
+        If aCnt < 1 Then
+            toolLblMsg1.Text = "変換ファイルが見つかりません。"
+            Exit Sub
+        End If
+        Try
+            gDATA_DateSt = Get_File_Date(aFiles(0))
+            gDATA_DateEd = Get_File_Date(aFiles(CInt(aCnt) - 1))
+            clsRapFile.gJapan2World = chkJapan2World.Checked
+            If System.IO.Path.GetExtension(aFiles(0)).ToUpper = ".RAP" Then
+                pRtn = clsRapFile.Read_RAP_DataFile(aFiles(0), ComParam.Get_UserPath() & "\RAP_Temp.CSV", 0)
+            Else
+                pRtn = clsRapFile.FileRead_RAP_Data(aFiles(0), 0)
+            End If
+            If pRtn < 0 Then Exit Sub
+            pIdoSt = clsRapFile.gIdo_XYData(0)
+            pIdoEd = clsRapFile.gIdo_XYData(clsRapFile.gIdo_Cnt - 1)
+            pKeidoSt = clsRapFile.gKeido_XYData(0)
+            pKeidoEd = clsRapFile.gKeido_XYData(clsRapFile.gKeido_Cnt - 1)
+        Catch ex As Exception
+            toolLblMsg1.Text = "変換ファイルが読み込めません。"
+            Exit Sub
+        End Try
+
+        GroupBox1.Enabled = True
+        GroupBox2.Enabled = True
+        GroupBox4.Enabled = True
+        btnGo.Enabled = True
+        toolLblMsg1.Text = "[" & gDATA_DateSt.ToString("yyyy/MM/dd") & " - " & gDATA_DateEd.ToString("yyyy/MM/dd") & "] " & aCnt.ToString & "ファイル"
+    End Sub
+
+    ' ファイル名の日付 (RAP: 1文字目の後に年4桁・月1桁(A/B/C = 10/11/12)・日2桁、CSV: yyyyMMdd)
+    Private Function Get_File_Date(ByVal aFile As String) As Date
+        Dim vName As String = clsRapFile.Get_File_Name_Without(aFile)
+        If System.IO.Path.GetExtension(aFile).ToUpper = ".RAP" Then
+            Return New Date(CInt(vName.Substring(1, 4)), "123456789ABC".IndexOf(vName.Substring(5, 1)) + 1, CInt(vName.Substring(6, 2)))
+        End If
+        Return New Date(CInt(vName.Substring(0, 4)), CInt(vName.Substring(4, 2)), CInt(vName.Substring(6, 2)))
+    End Function
+
+    ' ***************************************************************
+    '   変換先の指定 「...」
+    ' ***************************************************************
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim vPath As String = txtDir2.Text.Trim
+        ComParam.SelectFolderBrowserDialog(Me, vPath)
+        If vPath.Trim <> "" Then txtDir2.Text = vPath
     End Sub
 
 End Class
