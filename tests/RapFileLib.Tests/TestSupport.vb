@@ -10,12 +10,19 @@ Module TestSupport
         Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MISSION", "AMEDASRAP")
     End Function
 
+    ' A control of a form, by name, as its designer declares it.
+    Public Function Ctl(Of T As Control)(ByVal aForm As Form, ByVal aName As String) As T
+        Return CType(aForm.Controls.Find(aName, True)(0), T)
+    End Function
+
     ' Sets the globals as modMain does and copies the decoder and map into the user folder, as
     ' frm_main's Load does.
     Public Sub Install()
         gAppName_String = "AMEDASRAP"
         gVersion_String = "AMEDAS DATA(RAP)抽出変換 Ver.2.10 [お試し版]"
         ComParam = New clsComParameter
+        DEF_OUTPUT_DIR = ""
+        gMESH_ONOFF_FLAG = True
         Directory.CreateDirectory(UserPath())
         For Each name As String In {"R5000U.exe", "RapFileLib2.dll", "img_mapjapan.jpg"}
             File.Copy(Path.Combine(AppDir, name), Path.Combine(UserPath(), name), True)
