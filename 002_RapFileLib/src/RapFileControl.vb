@@ -2266,6 +2266,12 @@ Public Class RapFileControl
                 Application.DoEvents()
             Next i
 
+            ' The blocks below are 1st-level meshes, 80 by 80 cells from 48N and 118E, so the range
+            ' starts at the block that holds its first cell and the 2nd- and 3rd-level digits count
+            ' from that block's corner.
+            vIdo_Idx_Start = (vIdo_Idx_Start \ 80) * 80
+            vKeido_Idx_Start = (vKeido_Idx_Start \ 80) * 80
+
             '--- 指定された範囲のデータを別に保持する
             vIdo_Cnt = vIdo_Idx_End - vIdo_Idx_Start + 1
             vKeido_Cnt = vKeido_Idx_End - vKeido_Idx_Start + 1

@@ -192,7 +192,8 @@ Public Class frm_SetupMesh
             ' The map is reloaded from the file on every call, so earlier fills and outlines are
             ' discarded and each redraw starts from the plain image. If the file is missing or
             ' unreadable, the method returns without drawing or updating the counts.
-            PictureBox1.Image = Image.FromFile(Get_UserPath() & "\img_mapjapan_MESH.jpg")
+            ' Read through File, which takes the backslash path on every platform.
+            PictureBox1.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(Get_UserPath() & "\img_mapjapan_MESH.jpg")))
             '------------------------------------------------------------------------------------
             If (aPutList = 1) Then
                 ListBox1.Items.Clear()
