@@ -1,13 +1,10 @@
 ' The calls frm_AreaSelect's 実行 (Button3_Click) makes on each decoded slice of J2003101.RAP.
 ' Slice 5 (06:00) rows, north to south: 3,6,0,3,6 / 6,0,3,6,0 / 0,3,6,0,3 / 3,6,0,3,-1.
 Public Class ExtractionTests
-    Private ReadOnly OutDir As String = Path.Combine(UserPath(), "OUT")
+    Private ReadOnly OutDir As String = New_OutDir()
     Private ReadOnly rap As New RapFileControl()
 
     Public Sub New()
-        Install()
-        If Directory.Exists(OutDir) Then Directory.Delete(OutDir, True)
-        Directory.CreateDirectory(OutDir)
         rap.gJapan2World = False
     End Sub
 

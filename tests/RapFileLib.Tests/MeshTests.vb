@@ -1,13 +1,10 @@
 ' Output type 3 (standard regional mesh) over J2003101.RAP, as 実行 runs it with the data's own
 ' bounds, and the mesh dialog's list files.
 Public Class MeshTests
-    Private ReadOnly OutDir As String = Path.Combine(UserPath(), "OUT")
+    Private ReadOnly OutDir As String = New_OutDir()
     Private ReadOnly rap As New RapFileControl()
 
     Public Sub New()
-        Install()
-        If Directory.Exists(OutDir) Then Directory.Delete(OutDir, True)
-        Directory.CreateDirectory(OutDir)
         Dim csv As String = OutDir & "\J2003101.CSV"
         rap.Read_RAP_DataFile(RapFile, csv, 5, 0)
         rap.Make_IdoKeido_Mesh()

@@ -10,6 +10,15 @@ Module TestSupport
         Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MISSION", "AMEDASRAP")
     End Function
 
+    ' An empty output folder in the user folder, after Install.
+    Public Function New_OutDir() As String
+        Install()
+        Dim dir As String = Path.Combine(UserPath(), "OUT")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
     ' A control of a form, by name, as its designer declares it.
     Public Function Ctl(Of T As Control)(ByVal aForm As Form, ByVal aName As String) As T
         Return CType(aForm.Controls.Find(aName, True)(0), T)
