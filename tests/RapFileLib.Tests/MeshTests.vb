@@ -49,25 +49,21 @@ End Class
 Public Class MeshDialogTests
     ' Answers the next file dialog with a file name, through the dialog's own controls.
     Private Shared Sub Answer_File_Dialog(ByVal aFileName As String)
-        Dim watcher As New Threading.Thread(
-            Sub()
-                Do
-                    Threading.Thread.Sleep(300)
-                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-                        Dim box As Control = Find_All(f).FirstOrDefault(Function(c) TypeOf c Is ComboBox AndAlso c.Visible AndAlso c.Enabled AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
-                        Dim ok As Button = Find_All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
-                        If box IsNot Nothing And ok IsNot Nothing Then
-                            f.Invoke(Sub()
-                                         box.Text = aFileName
-                                         ok.PerformClick()
-                                     End Sub)
-                            Exit Sub
-                        End If
-                    Next
-                Loop
-            End Sub)
-        watcher.IsBackground = True
-        watcher.Start()
+        Watch_Forms(
+            Function(forms)
+                For Each f As Form In forms
+                    Dim box As Control = Find_All(f).FirstOrDefault(Function(c) TypeOf c Is ComboBox AndAlso c.Visible AndAlso c.Enabled AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
+                    Dim ok As Button = Find_All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open" OrElse b.Text = "Save")
+                    If box IsNot Nothing And ok IsNot Nothing Then
+                        f.Invoke(Sub()
+                                     box.Text = aFileName
+                                     ok.PerformClick()
+                                 End Sub)
+                        Return True
+                    End If
+                Next
+                Return False
+            End Function)
     End Sub
 
     Private Shared Function Find_All(ByVal aParent As Control) As IEnumerable(Of Control)

@@ -19,6 +19,18 @@ Module TestSupport
         Return dir
     End Function
 
+    ' A background thread that hands the open forms to aStep every 300 ms until aStep answers True.
+    Public Sub Watch_Forms(ByVal aStep As Func(Of Form(), Boolean))
+        Dim watcher As New Threading.Thread(
+            Sub()
+                Do
+                    Threading.Thread.Sleep(300)
+                Loop Until aStep(Application.OpenForms.Cast(Of Form)().ToArray())
+            End Sub)
+        watcher.IsBackground = True
+        watcher.Start()
+    End Sub
+
     ' A control of a form, by name, as its designer declares it.
     Public Function Ctl(Of T As Control)(ByVal aForm As Form, ByVal aName As String) As T
         Return CType(aForm.Controls.Find(aName, True)(0), T)
