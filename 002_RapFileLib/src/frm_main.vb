@@ -306,7 +306,12 @@ Public Class frm_main
         'クリックされたことにする
         Me.LinkLabel1.LinkVisited = True
         'リンクをクリックしたようにする
-        System.Diagnostics.Process.Start("http://www.fabrikam.example/cm/index.html")
+        ' Mono on Unix hands a URL to no opener: there the desktop's xdg-open takes it.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", "http://www.fabrikam.example/cm/index.html")
+        Else
+            System.Diagnostics.Process.Start("http://www.fabrikam.example/cm/index.html")
+        End If
     End Sub
 
 End Class

@@ -15,6 +15,31 @@ Public Class StartTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub LinkHandsTheMakersAddressToXdgOpen()
+        ' A recording xdg-open, first on PATH.
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "xdg-open-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(bin)
+        Dim opened As String = Path.Combine(bin, "opened.txt")
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & opened & ".tmp"" && mv """ & opened & ".tmp"" """ & opened & """" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            Using f As New frm_main()
+                Dim link As LinkLabel = Ctl(Of LinkLabel)(f, "LinkLabel1")
+                GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            End Using
+            Dim deadline As Date = Now.AddSeconds(10)
+            Do Until File.Exists(opened) OrElse Now > deadline
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.Equal({"http://www.fabrikam.example/cm/index.html"}, File.ReadAllLines(opened))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+    End Sub
+
     ' In the program's domain: closes the trial warning box, then keeps the main window's title
     ' and closes the main window.
     Private Shared Sub Close_Box_Then_Main()
