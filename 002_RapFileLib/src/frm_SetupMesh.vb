@@ -77,9 +77,8 @@ Public Class frm_SetupMesh
         Application.DoEvents()
         Me.TopMost = False                                  'ウィンドウを常に最前面に表示するかを指定
 
-        ' StretchImage scales the image to the control, but the hit test in PictureBox1_MouseDown
-        ' compares mouse coordinates with image pixel positions. The two agree only while the map
-        ' image is the same size as PictureBox1 (632×616).
+        ' StretchImage scales the image to the control; PictureBox1_MouseDown turns the mouse
+        ' position back into image pixels for its hit test.
         PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
 
         'メッシュ設定ファイルを読込む
@@ -502,8 +501,8 @@ Public Class frm_SetupMesh
     ''' cell; types 2 and 3 open the finer-grid dialog for it.
     ''' </summary>
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
-        Dim x3 As Double = e.X
-        Dim y3 As Double = e.Y
+        Dim x3 As Double = e.X * PictureBox1.Image.Width / PictureBox1.Width
+        Dim y3 As Double = e.Y * PictureBox1.Image.Height / PictureBox1.Height
 
 
         Dim  iMesh_Type  As Integer

@@ -70,16 +70,36 @@ Public Class MeshDialogTests
         Return aParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Find_All(c)))
     End Function
 
-    <Fact>
-    Public Sub ListIsSavedAndLoadedAsCsv()
+    ' frm_SetupMesh shown with the shipped 1st-level codes and map, and no list loaded.
+    Private Shared Function Show_Mesh_Dialog() As frm_SetupMesh
         Install()
         Directory.CreateDirectory(Path.Combine(UserPath(), "DATA"))
         File.Copy(Path.Combine(AppDir, "DATA", "PARAMETER_MESH.CSV"), Path.Combine(UserPath(), "DATA", "PARAMETER_MESH.CSV"), True)
         File.Copy(Path.Combine(AppDir, "img_mapjapan_MESH.jpg"), Path.Combine(UserPath(), "img_mapjapan_MESH.jpg"), True)
-        Dim list As String = Path.Combine(UserPath(), "MESH_LIST_" & Guid.NewGuid().ToString("N") & ".CSV")
         gLoad_MeshData1 = Nothing : gLoad_MeshData2 = Nothing : gLoad_MeshData3 = Nothing
-        Using f As New frm_SetupMesh()
-            f.Show()
+        Dim f As New frm_SetupMesh()
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ClickOnTheDrawnCellOfAStretchedMapSelectsIt()
+        Using f As frm_SetupMesh = Show_Mesh_Dialog()
+            ' The map stretched to one and a half times its size, as autoscaling stretches it.
+            Dim map As PictureBox = Ctl(Of PictureBox)(f, "PictureBox1")
+            map.Size = New Size(map.Image.Width * 3 \ 2, map.Image.Height * 3 \ 2)
+            ' Cell 5239 is drawn about image pixels (335-352, 259-272).
+            Dim click As New MouseEventArgs(MouseButtons.Left, 1, 344 * 3 \ 2, 265 * 3 \ 2, 0)
+            GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(map, {click})
+            Assert.Equal("5239", Ctl(Of TextBox)(f, "txtMeshNo").Text)
+            Assert.Equal({"5239"}, Ctl(Of ListBox)(f, "ListBox1").Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ListIsSavedAndLoadedAsCsv()
+        Dim list As String = Path.Combine(UserPath(), "MESH_LIST_" & Guid.NewGuid().ToString("N") & ".CSV")
+        Using f As frm_SetupMesh = Show_Mesh_Dialog()
             Ctl(Of TextBox)(f, "txtMeshNo").Text = "5239"
             Ctl(Of Button)(f, "Button6").PerformClick()
             Answer_File_Dialog(list)
