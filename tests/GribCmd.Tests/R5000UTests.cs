@@ -54,6 +54,15 @@ namespace GribCmd.Tests
         }
 
         [Fact]
+        public void MissingCommandFileEndsWithAFailureCode()
+        {
+            RunDecoder(Path.Combine(AppDir, "J2003101.RAP"), 5);
+            var p = Process.Start(Path.Combine(UserPath, "R5000U.exe"));
+            p.WaitForExit();
+            Assert.Equal(1, p.ExitCode);
+        }
+
+        [Fact]
         public void TimeIndexCountIsTheNumberOfSlices()
         {
             Assert.Equal(24, frm_main.Get_TimeIndex_Count(Path.Combine(AppDir, "J2003101.RAP")));

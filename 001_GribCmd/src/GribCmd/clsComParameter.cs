@@ -268,7 +268,7 @@ namespace GribCmd
             for (i = 0; i < tmpFiles1.Length; i++)
             {
                 tmpFileCnt2 = 0;
-                iPosNum = tmpFiles1[i].IndexOf(sTmpExt);
+                iPosNum = tmpFiles1[i].ToUpper().IndexOf(sTmpExt);
                 if (iPosNum > 0)
                 {
                     tmpFileCnt2 = 1;
@@ -310,7 +310,7 @@ namespace GribCmd
             for (j = 0; j < tmpFiles1.Length; j++)
             {
                 tmpFileCnt2 = 0;
-                iPosNum = tmpFiles1[j].IndexOf(sTmpExt);
+                iPosNum = tmpFiles1[j].ToUpper().IndexOf(sTmpExt);
                 if (iPosNum > 0)
                 {
                     tmpFileCnt2 = 1;

@@ -72,6 +72,8 @@ namespace GribCmd
             String sClmn;
             String sCmd_Filepath;
             StreamReader sr;
+            // A command that fails ends the program with 1, so its caller can tell.
+            int iExitCd = 0;
 
             try
             {
@@ -139,13 +141,14 @@ namespace GribCmd
             catch (Exception err)
             {
                 String str = err.Message;
+                iExitCd = 1;
             }
             finally
             {
                 System.Environment.CurrentDirectory = sCurrent_Directory;
                 System.IO.Directory.SetCurrentDirectory(sCurrent_Directory2);
 
-                System.Environment.Exit(0);
+                System.Environment.Exit(iExitCd);
             }
         }
 
