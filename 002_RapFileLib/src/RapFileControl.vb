@@ -205,11 +205,12 @@ Public Class RapFileControl
             '--- RAPファイル
             vOutFile = aOutFile
             ' Passing 1 lets FileRead_RAP_Data convert the axes. Passing 0 leaves them in the
-            ' file's datum even when the field is True.
+            ' file's datum even when the field is True. A decoded file that cannot be read fails
+            ' the call.
             If gJapan2World = True Then
-                Me.FileRead_RAP_Data(vOutFile, 1)
+                If Me.FileRead_RAP_Data(vOutFile, 1) < 0 Then vRet = -1
             Else
-                Me.FileRead_RAP_Data(vOutFile, 0)
+                If Me.FileRead_RAP_Data(vOutFile, 0) < 0 Then vRet = -1
             End If
 
         Catch ex As Exception
@@ -258,16 +259,18 @@ Public Class RapFileControl
             vRead.Close()
         Catch ex As Exception
             vRet = -1
+            If vRead IsNot Nothing Then vRead.Close()
         End Try
         vRead = Nothing
 
         vDirName = Me.Get_Directory_Name(aFileName)
         vNewFileName = vDirName.Trim + "\" + vOrg_Path
 
-        If File.Exists(aFileName) Then
+        ' A file whose first line cannot be read keeps its name.
+        If vRet = 0 And File.Exists(aFileName) Then
             ' File.Move throws when the target exists, so an earlier file with the same name is
-            ' deleted first.
-            If File.Exists(vNewFileName) Then
+            ' deleted first, unless it is this very file.
+            If File.Exists(vNewFileName) And vNewFileName <> aFileName Then
                 File.Delete(vNewFileName)
 
                 Application.DoEvents()
@@ -691,11 +694,12 @@ Public Class RapFileControl
 
             vStream.WriteLine(Me.gRAP_DateTime.Trim + ",0")
 
-            vStream.WriteLine("初期緯度," + String.Format("{0:###0.######0}", Me.gIdo_XYData(0)).Trim)
+            ' The header starts at the first row and column written.
+            vStream.WriteLine("初期緯度," + String.Format("{0:###0.######0}", Me.gIdo_XYData(vIdo_Idx_Start)).Trim)
             vStream.WriteLine("格子間隔," + String.Format("{0:###0.######0}", Me.gIdo_Dt).Trim)
             vStream.WriteLine("格子数  ," + vIdo_Cnt.ToString.Trim)
 
-            vStream.WriteLine("初期経度," + String.Format("{0:###0.######0}", Me.gKeido_XYData(0)).Trim)
+            vStream.WriteLine("初期経度," + String.Format("{0:###0.######0}", Me.gKeido_XYData(vKeido_Idx_Start)).Trim)
             vStream.WriteLine("格子間隔," + String.Format("{0:###0.######0}", Me.gKeido_Dt).Trim)
             vStream.WriteLine("格子数  ," + vKeido_Cnt.ToString.Trim)
 
@@ -717,6 +721,11 @@ Public Class RapFileControl
         Catch ex As Exception
             vRet = -2
 
+            ' The partly written file is released; a second failure while closing is ignored.
+            Try
+                If vStream IsNot Nothing Then vStream.Close()
+            Catch exx As Exception
+            End Try
             vStream = Nothing
             Return vRet
         End Try
@@ -888,18 +897,21 @@ Public Class RapFileControl
 
                 Application.DoEvents()
             Catch ex As Exception
-
+                ' Without its dated folder the matrix is not written, so the input keeps its data.
+                vRet = -2
+                Return vRet
             End Try
             Try
                 vStream = New StreamWriter(aFileName, False, System.Text.Encoding.Default) '--- ShiftJIS
 
                 vStream.WriteLine(Me.gRAP_DateTime.Trim + ",0")
 
-                vStream.WriteLine("初期緯度," + String.Format("{0:###0.######0}", Me.gIdo_XYData(0)).Trim)
+                ' The header starts at the first row and column written.
+                vStream.WriteLine("初期緯度," + String.Format("{0:###0.######0}", Me.gIdo_XYData(vIdo_Idx_Start)).Trim)
                 vStream.WriteLine("格子間隔," + String.Format("{0:###0.######0}", Me.gIdo_Dt).Trim)
                 vStream.WriteLine("格子数  ," + vIdo_Cnt.ToString.Trim)
 
-                vStream.WriteLine("初期経度," + String.Format("{0:###0.######0}", Me.gKeido_XYData(0)).Trim)
+                vStream.WriteLine("初期経度," + String.Format("{0:###0.######0}", Me.gKeido_XYData(vKeido_Idx_Start)).Trim)
                 vStream.WriteLine("格子間隔," + String.Format("{0:###0.######0}", Me.gKeido_Dt).Trim)
                 vStream.WriteLine("格子数  ," + vKeido_Cnt.ToString.Trim)
 
@@ -930,6 +942,11 @@ Public Class RapFileControl
                 vStream = Nothing
             Catch ex As Exception
                 vRet = -2
+                ' The partly written file is released; a second failure while closing is ignored.
+                Try
+                    If vStream IsNot Nothing Then vStream.Close()
+                Catch exx As Exception
+                End Try
                 Return vRet
             End Try
 
@@ -1683,7 +1700,7 @@ Public Class RapFileControl
 
                 vOutFileName = String.Concat(vWriteStrS)
 
-                clsAmdHspd.MAKE_CSVTIMES_FILEs_IDO(vOutFileName, vOutPath, "19601208")
+                vRet1 = clsAmdHspd.MAKE_CSVTIMES_FILEs_IDO(vOutFileName, vOutPath, "19601208")
                 If vRet1 <> 0 Then
                     vRet = vRet1
                     Return vRet
@@ -1869,7 +1886,7 @@ Public Class RapFileControl
                                       ByVal aKeido_Start As Double, _
                                       ByVal aIdo_End As Double, _
                                       ByVal aKeido_End As Double, ByVal aOutType As Integer, ByVal aTimeDirType As String) As Integer
-        ' Builds per-latitude file names under TIME_KEIDO\year and hands each to
+        ' Builds per-longitude file names under TIME_KEIDO\year and hands each to
         ' clsAmdHspd.MAKE_CSVTIMES_FILEs_KEIDO.
         Dim vRet As Integer = 0
 
@@ -1966,17 +1983,18 @@ Public Class RapFileControl
             Dim vWriteStrS() As String
             Dim vOutFileName As String
 
-            For i = vIdo_Idx_Start To vIdo_Idx_End
+            ' One file per longitude, as Get_Aria_RainData1C writes them.
+            For i = vKeido_Idx_Start To vKeido_Idx_End
                 vWriteStrS = New String() {vOutPath.Trim, _
                                            "\", _
                                            Me.gRAP_DateYYYY.Trim, _
                                            "_", _
-                                           String.Format("{0:###0.######0}", Me.gIdo_XYData(i)).Replace(".", "_").Trim, _
+                                           String.Format("{0:###0.######0}", Me.gKeido_XYData(i)).Replace(".", "_").Trim, _
                                            ".CSV"}
 
                 vOutFileName = String.Concat(vWriteStrS)
 
-                clsAmdHspd.MAKE_CSVTIMES_FILEs_KEIDO(vOutFileName, vOutPath, "19601208")
+                vRet1 = clsAmdHspd.MAKE_CSVTIMES_FILEs_KEIDO(vOutFileName, vOutPath, "19601208")
                 If vRet1 <> 0 Then
                     vRet = vRet1
                     Return vRet
@@ -3012,8 +3030,8 @@ Public Class RapFileControl
                                ByRef files() As String, _
                                ByRef aM As Long)
 
-        ' Adds files from the top folder only whose path contains ".RAP" or ".CSV" (upper case or
-        ' exact lower case), chosen from the pattern. The name without extension must also contain
+        ' Adds files from the top folder only whose path contains ".RAP" or ".CSV" (in any case),
+        ' chosen from the pattern. The name without extension must also contain
         ' an upper-case "J" or "O". Any exception is swallowed and leaves the list as built so
         ' far.
         Dim vFile As String
@@ -3038,7 +3056,7 @@ Public Class RapFileControl
 
                 Trim(vFile).IndexOf(searchExt)
 
-                i = Trim(vFile).IndexOf(searchExt)
+                i = Trim(vFile).ToUpper.IndexOf(searchExt)
                 If i > 0 Then cx = 1
 
                 i = Trim(vFile).IndexOf(searchExt.ToLower)

@@ -46,7 +46,7 @@ Public Class frm_RapInfo
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' A message matching both values is dropped without reaching the base handler, so the
         ' system menu's close does nothing; Button2 closes the form through Me.Close instead.
-        If m.Msg = 274 And m.WParam.ToInt32() = 61536 Then
+        If m.Msg = 274 AndAlso m.WParam.ToInt32() = 61536 Then
         Else
             ' Every other message must still reach the base handler, or the form would stop
             ' painting and responding.
@@ -176,6 +176,8 @@ Public Class frm_RapInfo
             '/--------------------------------------------------------
             '/--- RAPファイル情報を設定
             pRtn = clsRapFile.FileRead_RAP_Data(pOutFile, 0)
+            ' A CSV that cannot be read goes to the Catch below, which reports the failure.
+            If (pRtn < 0) Then Throw New InvalidDataException(pOutFile)
 
             ' The temporary CSV is deleted only after FileRead_RAP_Data and Auto_CSVFile_ReName
             ' have used it; deleting it earlier would leave them without a file.
@@ -250,7 +252,7 @@ Public Class frm_RapInfo
                 '/-------------------------------------------------------
             Else
                 '/-------------------------------------------------------
-                typOFD.InitialDirectory = pInFile.Trim()
+                typOFD.InitialDirectory = System.IO.Path.GetDirectoryName(pInFile.Trim())
                 '/-------------------------------------------------------
             End If
             '/-------------------------------------------------------
@@ -308,8 +310,8 @@ Public Class frm_RapInfo
                 For i = 0 To pTimeData.Length - 1
                     Me.txtTimeIdxNo.Items.Add(pTimeData(i))
                 Next
-                ' Throws if no items were added; the empty Catch then skips the messages and focus
-                ' below without any notice.
+                ' Throws if no items were added; the Catch then reports the failure instead of the
+                ' messages and focus below.
                 Me.txtTimeIdxNo.SelectedIndex = 0
 
                 Me.lblMsg01.Text = "[読み込み]ボタンを押してください。"
@@ -318,6 +320,7 @@ Public Class frm_RapInfo
             End If
 
         Catch ex As Exception
+            MessageBox.Show("正しく読み込むことが出来ませんでした。", "読み込み処理", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     '/ End of Sub "Button1_Click_1"
@@ -347,8 +350,8 @@ Public Class frm_RapInfo
             Dim pWork As String = String.Format("{0:HH:mm}", CDate(clsRapFile.gRAP_DateTime.Trim())).Trim
 
             ' The bound is the count fetched when the file was browsed, not gHourIndex_MaxCnt; if
-            ' the table is shorter, the exception stops the fill and the selection below is
-            ' skipped.
+            ' the table is shorter, the exception stops the fill, the selection below is skipped
+            ' and the failure is reported.
             For i = 0 To pHourIndex_MaxCnt - 1
                 Me.cmbTimeIdx.Items.Add(clsRapFile.gRAP_TimeTable(i))
                 ' Only the HH:mm part is compared, so "2010/07/01 13:30" matches an entry "13:30";
@@ -363,6 +366,7 @@ Public Class frm_RapInfo
             Me.cmbTimeIdx.SelectedIndex = pIndex
 
         Catch ex As Exception
+            MessageBox.Show("正しく読み込むことが出来ませんでした。", "読み込み処理", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         '/-------------------------------------------------------

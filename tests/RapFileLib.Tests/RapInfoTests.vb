@@ -31,6 +31,27 @@ Public Class RapInfoTests
     End Sub
 
     <Fact>
+    Public Sub DecodedFileThatCannotBeReadFailsTheRead_AndAFileWithoutSlicesIsReported()
+        Install()
+        ' The decoder writes nothing for a day that the trial does not decode, so the read meets
+        ' the CSV already at the output path, here one whose latitude is no number.
+        Dim other As String = Path.Combine(UserPath(), "J2003102.RAP")
+        File.Copy(RapFile, other, True)
+        Dim outFile As String = Write_Csv("RAP_Temp.CSV", "2003/01/02 01:00:00", "1,2")
+        File.WriteAllLines(outFile, File.ReadAllLines(outFile).Select(Function(l) l.Replace("Latitude,35.2", "Latitude,x")))
+        Assert.Equal(-1, New RapFileControl().Read_RAP_DataFile(other, outFile, 0))
+
+        ' frm_RapInfo's "..." on a file that holds no slice says so.
+        Using f As New frm_RapInfo()
+            f.Show()
+            Answer_File_Dialog(outFile)
+            Dim boxes As List(Of String) = Answer_Boxes("OK", 1)
+            Ctl(Of Button)(f, "Button1").PerformClick()
+            Assert.Equal({"読み込み処理"}, boxes)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TimeTableIsHourlyFor24SlicesAndHalfHourlyFor48()
         Install()
         Dim rap As New RapFileControl()
