@@ -31,6 +31,10 @@ Public Class frm_SetupMesh
     ''' cell.
     ''' </summary>
     Private pMeshCodeOnOff() As Integer
+    ''' <summary>
+    ''' gLoad_MeshData1, 2 and 3 as they stood on opening, for Button5.
+    ''' </summary>
+    Private pSave_MeshData() As Object
 
     Public Sub New()
 
@@ -50,7 +54,7 @@ Public Class frm_SetupMesh
         'ウィンドウへのメッセージを変数mに変換
         'Windows イベントで」×」ボタン操作だけをコントロール
         'SC_CLOSEは×ボタン操作
-        If m.Msg = &H112 And m.WParam.ToInt32() = &HF060 Then
+        If m.Msg = &H112 AndAlso m.WParam.ToInt32() = &HF060 Then
             'Windowsへのメッセージを「無効」にする
         Else
             '上記以外なら通常通り親クラスのWndProcを使用する
@@ -90,7 +94,7 @@ Public Class frm_SetupMesh
             pMesh_CSV_File = mocComParameter.ComParam.Get_UserPath & pMesh_CSV_File.Trim
 
             ' Code page 932 (Shift_JIS) is used for every file this form reads and writes, so the
-            ' saved CSV and the snapshot read back with the same encoding.
+            ' saved CSV reads back with the same encoding.
             Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
             mocComParameter.gDEF_Mesh1Code = System.IO.File.ReadAllLines(pLoad_FilePath, utf8Enc)
             ' Both arrays are indexed in step with gDEF_Mesh1Code. ReDim(Length) makes each of
@@ -141,7 +145,7 @@ Public Class frm_SetupMesh
             cmbMeshType.SelectedIndex = 0
         End Try
         '----------------------------------------------------
-        '作業フォルダへメッシュ設定ファイルを書き込み
+        '現在のメッシュ情報を保存用にコピーする
         '----------------------------------------------------
         Save_Mesh_Data()
 
@@ -237,6 +241,7 @@ Public Class frm_SetupMesh
             '罫線（枠線）
             Dim myPen As New Pen(Color.Black, 0.1)
             Dim myFont As New Font("Arial", 8)
+            Dim myBrush As New SolidBrush(Color.FromArgb(128, Color.Red))
 
             JC = 0
             For i As Integer = 0 To OneAreaJMax - 1
@@ -280,13 +285,13 @@ Public Class frm_SetupMesh
                             ' call only 0 and 1 remain, whatever aPutList is.
                             If pMeshCodeOnOff(k) = 1 Then
                                 Dim myRectangleF As New RectangleF(dx1, dy1, dx2 - dx1, dy2 - dy1)
-                                g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                                g.FillRectangle(myBrush, myRectangleF)
                                 If (aPutList = 1) Then
                                     ListBox1.Items.Add(pMeshFullCode(k).Trim)
                                 End If
                             ElseIf pMeshCodeOnOff(k) = 2 Then
                                 Dim myRectangleF As New RectangleF(dx1, dy1, dx2 - dx1, dy2 - dy1)
-                                g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                                g.FillRectangle(myBrush, myRectangleF)
                                 If (aPutList = 1) Then
                                     ListBox1.Items.Add(pMeshFullCode(k).Trim)
                                 End If
@@ -305,6 +310,9 @@ Public Class frm_SetupMesh
                 JC += jj
             Next
             g.Dispose()
+            myPen.Dispose()
+            myFont.Dispose()
+            myBrush.Dispose()
 
             PictureBox1.Refresh()
             If (aPutList = 1) Then
@@ -709,30 +717,34 @@ Public Class frm_SetupMesh
 
         Application.DoEvents()
         Try
-            ' The selection is cleared before the file is read, so a rejected or unreadable file
-            ' leaves no cell selected.
-            Array.Clear(pMeshFullCode, 0, pMeshFullCode.Length)
-            Array.Clear(pMeshCodeOnOff, 0, pMeshCodeOnOff.Length)
+            ' The file is checked into new selection arrays. They and the lines replace the
+            ' selection and gLoad_MeshData1 only when the whole file has passed, so a rejected or
+            ' unreadable file leaves the selection as it was.
+            Dim wFullCode(pMeshFullCode.Length - 1) As String
+            Dim wOnOff(pMeshCodeOnOff.Length - 1) As Integer
             Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            gLoad_MeshData1 = System.IO.File.ReadAllLines(pMesh_CSV_File, utf8Enc)
+            Dim wLoad_Data() As String = System.IO.File.ReadAllLines(pMesh_CSV_File, utf8Enc)
             For ii As Integer = 0 To gDEF_Mesh1Code.Length - 1
-                For jj As Integer = 0 To gLoad_MeshData1.Length - 1
+                For jj As Integer = 0 To wLoad_Data.Length - 1
                     ' Every line must be exactly four characters as read, without Trim, so a blank
                     ' line or trailing spaces reject the whole file. Lines not in gDEF_Mesh1Code
                     ' are ignored, and duplicates mark the same cell once.
-                    If gLoad_MeshData1(jj).Length <> 4 Then
+                    If wLoad_Data(jj).Length <> 4 Then
                         MessageBox.Show("1次メッシュ番号を指定してください。", "抽出1次メッシュの読み込み", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
-                    If gDEF_Mesh1Code(ii).Trim = gLoad_MeshData1(jj).Trim Then
-                        lblMeshNo.Text = gLoad_MeshData1(jj).Trim
-                        txtMeshNo.Text = gLoad_MeshData1(jj).Trim
-                        pMeshCodeOnOff(ii) = 1
-                        pMeshFullCode(ii) = gLoad_MeshData1(jj).Trim
+                    If gDEF_Mesh1Code(ii).Trim = wLoad_Data(jj).Trim Then
+                        lblMeshNo.Text = wLoad_Data(jj).Trim
+                        txtMeshNo.Text = wLoad_Data(jj).Trim
+                        wOnOff(ii) = 1
+                        wFullCode(ii) = wLoad_Data(jj).Trim
                         Exit For
                     End If
                 Next
             Next
+            gLoad_MeshData1 = wLoad_Data
+            pMeshCodeOnOff = wOnOff
+            pMeshFullCode = wFullCode
             ' Loading replaces any finer selection and switches to type 1.
             gLoad_MeshData2 = Nothing
             gLoad_MeshData3 = Nothing
@@ -983,19 +995,19 @@ Public Class frm_SetupMesh
     End Sub
 
     ''' <summary>
-    ''' gLoad_MeshData1 is restored from the snapshot before the question is asked. Closing here
-    ''' sets gOk_CancelFlag = False.
+    ''' After Yes, every level is restored from the snapshot taken on opening; No leaves the edits
+    ''' in place. Closing here sets gOk_CancelFlag = False.
     ''' </summary>
     Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim strMessage As String = "メッシュ抽出設定をキャンセルしてもよろしいですか？"
+        If MessageBox.Show(strMessage, "メッシュ設定キャンセル確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            Exit Sub                            ' 処理の中断
+        End If
         '----------------------------------------------------------------------------------
         '現在のメッシュ情報を保存用に戻す
         '----------------------------------------------------------------------------------
         Load_Mesh_Data()
         Application.DoEvents()
-        Dim strMessage As String = "メッシュ抽出設定をキャンセルしてもよろしいですか？"
-        If MessageBox.Show(strMessage, "メッシュ設定キャンセル確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
-            Exit Sub                            ' 処理の中断
-        End If
         gOk_CancelFlag = False
         Me.Close()
     End Sub
@@ -1059,6 +1071,8 @@ Public Class frm_SetupMesh
     ''' redrawing. Entries of pMeshFullCode that are Nothing are skipped.
     ''' </summary>
     Private Sub ListBox1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox1.MouseDoubleClick
+        ' A double click on an empty list, or with no item selected, has nothing to remove.
+        If ListBox1.SelectedItem Is Nothing Then Exit Sub
         Dim strTemp As String = ListBox1.SelectedItem.ToString.Trim
         Dim j As Integer
         Dim reply As System.Windows.Forms.DialogResult
@@ -1269,35 +1283,19 @@ Public Class frm_SetupMesh
     '現在のメッシュ情報を保存用にコピーする
     '----------------------------------------------------------------------------------
     Private Sub Save_Mesh_Data()
-        ' Only gLoad_MeshData1 goes into RAP_Temp.BIN; gLoad_MeshData2 and gLoad_MeshData3 are not
-        ' part of the snapshot. When gLoad_MeshData1 is Nothing, the loop throws after the file
-        ' has been opened and the error is swallowed.
-        Dim i As Integer
-        Dim sw As System.IO.StreamWriter
-        Try
-            Dim strCheckPath As String = mocComParameter.ComParam.Get_UserPath() & "\RAP_Temp.BIN"
-            sw = New System.IO.StreamWriter(strCheckPath, False, System.Text.Encoding.GetEncoding(932))
-            For i = 0 To gLoad_MeshData1.Length - 1
-                sw.WriteLine(gLoad_MeshData1(i).Trim)
-            Next
-            sw.Close()
-            sw = Nothing
-        Catch ex As Exception
-        End Try
+        ' A copy of every level, Nothing included, is kept in the form. The finer dialogs opened
+        ' from here change gLoad_MeshData2 and 3 too, so all three make up the snapshot.
+        pSave_MeshData = {gLoad_MeshData1?.Clone(), gLoad_MeshData2?.Clone(), gLoad_MeshData3?.Clone()}
     End Sub
 
     '----------------------------------------------------------------------------------
     '現在のメッシュ情報を保原本に戻す
     '----------------------------------------------------------------------------------
     Private Sub Load_Mesh_Data()
-        ' Replaces gLoad_MeshData1 with the snapshot lines. A missing or unreadable file leaves it
-        ' unchanged. An empty file gives a zero-length array, not Nothing.
-        Try
-            Dim strCheckPath As String = mocComParameter.ComParam.Get_UserPath() & "\RAP_Temp.BIN"
-            Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            gLoad_MeshData1 = System.IO.File.ReadAllLines(strCheckPath, utf8Enc)
-        Catch ex As Exception
-        End Try
+        ' Puts every level back as the snapshot holds it.
+        gLoad_MeshData1 = pSave_MeshData(0)
+        gLoad_MeshData2 = pSave_MeshData(1)
+        gLoad_MeshData3 = pSave_MeshData(2)
     End Sub
 
 End Class

@@ -32,6 +32,10 @@ Public Class frm_SetupMesh2
     Private wY_Ed As Double = 0
 
     Private pMesh2_Data_Counts As Integer = 0
+    ''' <summary>
+    ''' gLoad_MeshData2 and 3 as they stood on opening, for Button5.
+    ''' </summary>
+    Private pSave_MeshData() As Object
 
     ''' <summary>
     ''' &amp;H112 is WM_SYSCOMMAND. Swallowing SC_CLOSE disables the title-bar close button and
@@ -41,7 +45,7 @@ Public Class frm_SetupMesh2
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Const SC_CLOSE As Integer = &HF060
 
-        If m.Msg = &H112 And (m.WParam.ToInt32 = SC_CLOSE) Then
+        If m.Msg = &H112 AndAlso (m.WParam.ToInt32 = SC_CLOSE) Then
             Return
         End If
 
@@ -70,6 +74,7 @@ Public Class frm_SetupMesh2
         txtMeshNo.Text = ""
 
         If gLoad_MeshData2 Is Nothing Then
+            Call Save_Mesh_Data()
             Init_Mesh2()
         Else
             Try
@@ -120,8 +125,8 @@ Public Class frm_SetupMesh2
             Catch ex As Exception
             End Try
 
-            ' Snapshot of gLoad_MeshData2 as it stood on opening, so Button5 can undo a load done
-            ' in this dialog. It is written only on this branch.
+            ' Snapshot of gLoad_MeshData2 and 3 as they stood on opening, so Button5 can undo a
+            ' load done in this dialog. The branch above takes it as well.
             Call Save_Mesh_Data()
 
 
@@ -146,7 +151,10 @@ Public Class frm_SetupMesh2
         Try
             Dim pen_Line As Pen = New Pen(Color.Black, 0.1)
             Dim img As Bitmap = New Bitmap(PictureBox1.Width, PictureBox1.Height)
+            ' The previous drawing is released once the new one is shown.
+            Dim oldImg As Image = PictureBox1.Image
             PictureBox1.Image = img
+            If oldImg IsNot Nothing Then oldImg.Dispose()
             Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)  '描画先とするImageオブジェクト
             g.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.HighSpeed
             lblMeshNo.Text = pMesh_Now_Code.Trim
@@ -207,6 +215,7 @@ Public Class frm_SetupMesh2
 
             Dim tTITLE As String = ""
             Dim wFontSpace As New System.Drawing.Font("Arial", 8)
+            Dim wBrush As New SolidBrush(Color.FromArgb(128, Color.Red))
             Dim wY1 As Double = 0
             Dim wY2 As Double = 0
             Dim wX1 As Double = 0
@@ -233,7 +242,7 @@ Public Class frm_SetupMesh2
                     ' then turned into 1, so after any redraw only 0 and 1 remain.
                     If pMeshCodeOnOff(i, tY) = 1 Then
                         Dim rect As New RectangleF(CSng(wX1), CSng(wY1), CSng(wX2 - wX1), CSng(wY2 - wY1))
-                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), rect)
+                        g.FillRectangle(wBrush, rect)
 
                         tTITLE = gDEF_MESH_NAME1.Trim & "-" & CStr(pDEF_PICBOX_MASU - i - 1).Trim & CStr(tY).Trim
                         If aPutList = 1 Then ListBox1.Items.Add(tTITLE.Trim)
@@ -245,7 +254,7 @@ Public Class frm_SetupMesh2
                     Else
                         If pMeshCodeOnOff(i, tY) = 2 Then
                             Dim rect As New RectangleF(CSng(wX1), CSng(wY1), CSng(wX2 - wX1), CSng(wY2 - wY1))
-                            g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), rect)
+                            g.FillRectangle(wBrush, rect)
 
                             tTITLE = gDEF_MESH_NAME1.Trim & "-" & CStr(pDEF_PICBOX_MASU - i - 1).Trim & CStr(tY).Trim
                             If aPutList = 1 Then ListBox1.Items.Add(tTITLE.Trim)
@@ -267,6 +276,11 @@ Public Class frm_SetupMesh2
             Next
 
             g.Dispose()
+            pen_Line.Dispose()
+            wFont2.Dispose()
+            wFont_Space.Dispose()
+            wFontSpace.Dispose()
+            wBrush.Dispose()
             PictureBox1.Refresh()
 
             Dim tTEXT As String = ""
@@ -284,9 +298,8 @@ Public Class frm_SetupMesh2
             '読み込み分
             pMesh2_Data_Counts = 0
             ' Counts loaded entries of other primary meshes, so lblCounts shows that number plus
-            ' the list count. When gLoad_MeshData2 is Nothing, or an entry is shorter than four
-            ' characters, this throws and the Catch leaves both count labels unchanged.
-            For i = 0 To gLoad_MeshData2.Length - 1
+            ' the list count. With no loaded data there are none.
+            For i = 0 To If(gLoad_MeshData2?.Length, 0) - 1
                 tTEXT = gLoad_MeshData2(i).Trim
                 tTITLE = tTEXT.Substring(0, 4)
                 If tTITLE.Trim <> gDEF_MESH_NAME1.Trim Then
@@ -329,11 +342,10 @@ Public Class frm_SetupMesh2
                 wX2 = wX1 + wDotStepX
                 For tX = 0 To pDEF_PICBOX_MASU - 1
 
-                    ' Both bounds are inclusive, so a point exactly on a shared line matches two
-                    ' cells and toggles each. A click outside the grid matches nothing but still
-                    ' redraws.
-                    If wX1 <= wX And wX <= wX2 Then
-                        If wY1 <= wY And wY <= wY2 Then
+                    ' The far bounds are exclusive, so a point exactly on a shared line belongs to
+                    ' one cell only. A click outside the grid matches nothing but still redraws.
+                    If wX1 <= wX And wX < wX2 Then
+                        If wY1 <= wY And wY < wY2 Then
                             pMesh_Now_Code = gDEF_MESH_NAME1.Trim & "-" & CStr(pDEF_PICBOX_MASU - tY - 1).Trim & CStr(tX).Trim
 
                             ' Any non-zero state, listed or pending, toggles back to 0.
@@ -397,9 +409,8 @@ Public Class frm_SetupMesh2
             Dim wFlag As Integer = 0
 
             ' The six-character form becomes state 1 and the seven-character form state 2, and the
-            ' redraw below lists both alike. The primary part must appear in gDEF_Mesh1Code but
-            ' need not equal gDEF_MESH_NAME1; the cell is marked on the current grid and listed
-            ' under gDEF_MESH_NAME1.
+            ' redraw below lists both alike. The primary part must appear in gDEF_Mesh1Code and be
+            ' gDEF_MESH_NAME1, the cell this grid shows, so the listed code is the typed one.
             If wMeshNo.Length = 6 Then
                 wMesh_No1 = wMeshNo.Substring(0, 4)
                 wMesh_No2 = wMeshNo.Substring(4, 2)
@@ -411,6 +422,7 @@ Public Class frm_SetupMesh2
                         Exit For
                     End If
                 Next
+                If wMesh_No1.Trim <> gDEF_MESH_NAME1.Trim Then wFlag = 0
                 If wFlag = 0 Then
                     If wMeshNo.IndexOf("-") < 0 Then
                         MessageBox.Show("正しく2次メッシュ番号(######)を入力してください。", "メッシュ番号入力設定", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -452,6 +464,7 @@ Public Class frm_SetupMesh2
                         Exit For
                     End If
                 Next
+                If wMesh_No1.Trim <> gDEF_MESH_NAME1.Trim Then wFlag = 0
                 If wFlag = 0 Then
                     If wMeshNo.IndexOf("-") < 0 Then
                         MessageBox.Show("正しく2次メッシュ番号(######)を入力してください。", "メッシュ番号入力設定", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -525,15 +538,14 @@ Public Class frm_SetupMesh2
         Application.DoEvents()
 
         Try
-            ' The grid is cleared and gLoad_MeshData2 replaced before any line is checked. A load
-            ' that aborts therefore leaves the grid empty and gLoad_MeshData2 holding the file's
-            ' lines, trimmed up to the failing one.
-            Array.Clear(pMeshCodeOnOff, 0, pMeshCodeOnOff.Length)
+            ' The lines are checked into a new grid. It and the lines replace the grid and
+            ' gLoad_MeshData2 only when every line has passed, so a load that aborts leaves both
+            ' as they were.
+            Dim wOnOff(pDEF_PICBOX_MASU, pDEF_PICBOX_MASU) As Integer
 
-            ' Code page 932 is Shift_JIS, the same encoding used when saving and for the temporary
-            ' file.
+            ' Code page 932 is Shift_JIS, the same encoding used when saving.
             Dim tEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            gLoad_MeshData2 = File.ReadAllLines(pMesh_CSV_File2, tEnc)
+            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File2, tEnc)
 
             Dim i As Integer = 0
             Dim wMesh_No1 As String = ""
@@ -541,8 +553,8 @@ Public Class frm_SetupMesh2
             Dim wData_LINE As String = ""
             Dim wPTN_X As Integer = 0
             Dim wPTN_Y As Integer = 0
-            For i = 0 To gLoad_MeshData2.Length - 1
-                wData_LINE = gLoad_MeshData2(i).Trim
+            For i = 0 To wLoad_Data.Length - 1
+                wData_LINE = wLoad_Data(i).Trim
 
                 ' Any line that is not 6 or 7 characters long, including a blank one, aborts the
                 ' whole load with a message.
@@ -565,7 +577,7 @@ Public Class frm_SetupMesh2
                     wMesh_No2 = wData_LINE.Substring(4, 2)
                 End If
 
-                gLoad_MeshData2(i) = wData_LINE.Trim
+                wLoad_Data(i) = wData_LINE.Trim
                 If wMesh_No1.Trim = gDEF_MESH_NAME1.Trim Then
                     wData_LINE = wMesh_No1.Trim & "-" & wMesh_No2.Trim
                     wPTN_X = pDEF_PICBOX_MASU - CInt(wMesh_No2.Substring(0, 1)) - 1
@@ -576,15 +588,17 @@ Public Class frm_SetupMesh2
                     End If
                     ' A cell listed twice in the file aborts the load. 123456 and 1234-56 count as
                     ' the same cell.
-                    If pMeshCodeOnOff(wPTN_X, wPTN_Y) = 1 Then
+                    If wOnOff(wPTN_X, wPTN_Y) = 1 Then
                         MessageBox.Show(wData_LINE.Trim & ":データが重複しております。", "メッシュ番号入力設定", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
-                    pMeshCodeOnOff(wPTN_X, wPTN_Y) = 1
+                    wOnOff(wPTN_X, wPTN_Y) = 1
                     pMesh_Now_Code = wData_LINE
                     lblMeshNo.Text = pMesh_Now_Code.Trim
                 End If
             Next
+            gLoad_MeshData2 = wLoad_Data
+            pMeshCodeOnOff = wOnOff
 
             gLoad_MeshData3 = Nothing
 
@@ -624,19 +638,21 @@ Public Class frm_SetupMesh2
             Exit Sub
         End If
 
+        Dim pCSV_File As StreamWriter
         Try
             Dim tSAVE As String = ComParam.Get_Directory_Name(pMesh_CSV_File2)
             If Not Directory.Exists(tSAVE) Then
                 Directory.CreateDirectory(tSAVE)
                 Application.DoEvents()
             End If
+
+            ' Append is False, so an existing file is replaced. Saving does not change
+            ' gLoad_MeshData2; only Button2 applies the list.
+            pCSV_File = New StreamWriter(pMesh_CSV_File2, False, System.Text.Encoding.GetEncoding(932))
         Catch ex As Exception
             MessageBox.Show("抽出2次メッシュの保存に失敗しました。", "抽出メッシュ・データの保存", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
-
-        ' Append is False, so an existing file is replaced. Saving does not change
-        ' gLoad_MeshData2; only Button2 applies the list.
-        Dim pCSV_File As New StreamWriter(pMesh_CSV_File2, False, System.Text.Encoding.GetEncoding(932))
 
         Dim j As Integer = 0
         Dim tTITLE As String = ""
@@ -668,6 +684,11 @@ Public Class frm_SetupMesh2
             gDEF_MESH_TYPE = 2
         Catch ex As Exception
             MessageBox.Show("抽出2次メッシュの保存に失敗しました。", "抽出メッシュ・データの保存", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The file is released; a second failure while closing is ignored.
+            Try
+                If pCSV_File IsNot Nothing Then pCSV_File.Close()
+            Catch exx As Exception
+            End Try
         End Try
 
     End Sub
@@ -792,8 +813,8 @@ Public Class frm_SetupMesh2
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        ' Restores only gLoad_MeshData2. gLoad_MeshData3 and gDEF_MESH_TYPE keep whatever Button3
-        ' set. If the temporary file cannot be read, gLoad_MeshData2 stays as it is.
+        ' Restores gLoad_MeshData2 and 3 as they were on opening. gDEF_MESH_TYPE keeps whatever
+        ' Button3 set.
         Call Load_Mesh_Data()
         Application.DoEvents()
         gOk_CancelFlag = False
@@ -841,39 +862,15 @@ Public Class frm_SetupMesh2
     End Sub
 
     ''' <summary>
-    ''' Replaces any earlier copy with one trimmed entry per line. Load_Mesh_Data reads the same
-    ''' file back.
+    ''' Keeps a copy of gLoad_MeshData2 and 3, Nothing included, in the form. Load_Mesh_Data puts
+    ''' the same copy back.
     ''' </summary>
     Private Sub Save_Mesh_Data()
-        Try
-            Dim pTEMP_FILE As String = ComParam.Get_UserPath & "\RAP_Temp.BIN"
-
-            Dim pCSV_File As New StreamWriter(pTEMP_FILE, False, System.Text.Encoding.GetEncoding(932))
-
-            Dim j As Integer = 0
-
-            For j = 0 To gLoad_MeshData2.Length - 1
-                pCSV_File.WriteLine(gLoad_MeshData2(j).Trim)
-            Next
-
-            pCSV_File.Close()
-            pCSV_File = Nothing
-
-        Catch ex As Exception
-        End Try
+        pSave_MeshData = {gLoad_MeshData2?.Clone(), gLoad_MeshData3?.Clone()}
     End Sub
 
     Private Sub Load_Mesh_Data()
-
-        Try
-            Dim tFILE As String = ComParam.Get_UserPath & "\RAP_Temp.BIN"
-
-            Dim tEncode As Encoding = System.Text.Encoding.GetEncoding(932)
-            gLoad_MeshData2 = IO.File.ReadAllLines(tFILE, tEncode)
-
-        Catch ex As Exception
-
-        End Try
-
+        gLoad_MeshData2 = pSave_MeshData(0)
+        gLoad_MeshData3 = pSave_MeshData(1)
     End Sub
 End Class

@@ -3,7 +3,8 @@ Imports System.Text
 ''' <summary>
 ''' Dialog state is held in two places. The grids (pMeshCodeOnOff, pMeshCodeOnOff3) and ListBox1
 ''' describe the current second-order cell only. gLoad_MeshData3 holds every chosen third-order code
-''' across all cells. A grid click, Save or Set merges the list back into gLoad_MeshData3.
+''' across all cells. A grid click, a typed code, Save or Set merges the choice into
+''' gLoad_MeshData3.
 ''' </summary>
 Public Class frm_SetupMesh3
 
@@ -21,6 +22,7 @@ Public Class frm_SetupMesh3
     Private pMeshCodeOnOff3(,) As Integer = New Integer(0, 0) {} '3次メッシュOn/Off Code
 
     Private pMesh_Now_Code As String = "0000"       'Now Mesh_No
+    Private pSave_MeshData3() As String              'gLoad_MeshData3 as it stood on opening, for Button5
 
     '●描画用補助データ
     Private pDEF_PICBOX_MASU As Integer = 8
@@ -58,7 +60,7 @@ Public Class frm_SetupMesh3
     ''' <remarks></remarks>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         '最大化要求を無視する
-        If m.Msg = &H112 And m.WParam.ToInt32() = &HF030 Then
+        If m.Msg = &H112 AndAlso (m.WParam.ToInt32() And &HFFF0) = &HF030 Then
         Else
             MyBase.WndProc(m)
         End If
@@ -99,6 +101,7 @@ Public Class frm_SetupMesh3
 
         '
         If gLoad_MeshData3 Is Nothing Then
+            Call Save_Mesh_Data()
             Call Init_Mesh2()
             Call Init_Mesh3(1)
         Else
@@ -112,21 +115,22 @@ Public Class frm_SetupMesh3
                     strMesh = gLoad_MeshData3(i).Trim()
 
                     'Mesh_Check
-                    If strMesh.Length < 6 Then
-                        ' The scan stops at the first entry that is not 6 ("######") or 7
-                        ' ("####-##") characters long, so later entries are not placed on the
+                    If strMesh.Length < 8 Then
+                        ' The scan stops at the first entry that is not 8 ("########") or 9
+                        ' ("####-####") characters long, so later entries are not placed on the
                         ' grid. A non-digit makes CInt throw, and the Catch ends the scan the same
-                        ' way.
+                        ' way. The second-order digits of the last entry of this cell pick the
+                        ' current cell.
                         Exit For
                     End If
-                    If strMesh.Length > 7 Then
+                    If strMesh.Length > 9 Then
                         Exit For
                     End If
 
                     '#####################################################################
                     strMesh1 = strMesh.Substring(0, 4)
                     If strMesh1.Trim = gDEF_MESH_NAME1.Trim() Then
-                        If strMesh.Length = 6 Then
+                        If strMesh.Length = 8 Then
                             strMesh2 = strMesh.Substring(4, 2)
                             strMesh = strMesh1.Trim() & "-" & strMesh2.Trim
 
@@ -146,7 +150,7 @@ Public Class frm_SetupMesh3
                             pMeshCodeOnOff(PictureX, PictureY) = 1
                             pMesh_Now_Code = strMesh
                             lblMeshNo.Text = pMesh_Now_Code.Trim
-                        ElseIf strMesh.Length = 7 Then
+                        ElseIf strMesh.Length = 9 Then
                             strMesh2 = strMesh.Substring(5, 2)
                             strMesh = strMesh1.Trim() & "-" & strMesh2.Trim
 
@@ -168,9 +172,8 @@ Public Class frm_SetupMesh3
             Catch ex As Exception
             End Try
 
-            ' Snapshot taken before any edit so that Cancel can read it back through
-            ' Load_Mesh_Data. It is written only on this branch, when the form opened with
-            ' existing codes.
+            ' Snapshot taken before any edit so that Cancel can put it back through
+            ' Load_Mesh_Data. The branch above takes it as well.
             Call Save_Mesh_Data()
             Application.DoEvents()
             Call Init_Mesh2()
@@ -208,12 +211,16 @@ Public Class frm_SetupMesh3
             Dim strMesh1 As String, strMesh2 As String, strMesh3 As String
             Dim PictureX As Integer, PictureY As Integer
             Dim Pen_M As New Pen(Color.Black, 0.1)
+            Dim Brush_M As New SolidBrush(Color.FromArgb(128, Color.Red))
             strMesh = ""
 
             '描画先とするImageオブジェクトを作成する
             Dim canvas As New Bitmap(PictureBox1.Width, PictureBox1.Height)
             'ImageオブジェクトのGraphicsオブジェクトを作成する
+            ' The previous drawing is released once the new one is shown.
+            Dim oldImg As Image = PictureBox1.Image
             PictureBox1.Image = canvas
+            If oldImg IsNot Nothing Then oldImg.Dispose()
             Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
             g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
 
@@ -347,7 +354,7 @@ Public Class frm_SetupMesh3
                     If pMeshCodeOnOff(PaintX, PaintY) = 1 Then
                         '四角を描画する
                         myRectangleF = New RectangleF(CSng(X_St), CSng(Y_St), CSng(X_Ed - X_St), CSng(Y_Ed - Y_St))
-                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                        g.FillRectangle(Brush_M, myRectangleF)
 
                         strMesh = gDEF_MESH_NAME1.Trim() & "-" & CStr(pDEF_PICBOX_MASU - PaintX - 1).Trim() & CStr(PaintY).Trim()
                         g.DrawLine(Pen_M, CInt(X_St), CInt(Y_St), CInt(X_Ed), CInt(Y_St))
@@ -358,7 +365,7 @@ Public Class frm_SetupMesh3
                     ElseIf pMeshCodeOnOff(PaintX, PaintY) = 2 Then
                         '四角を描画する
                         myRectangleF = New RectangleF(CSng(X_St), CSng(Y_St), CSng(X_Ed - X_St), CSng(Y_Ed - Y_St))
-                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                        g.FillRectangle(Brush_M, myRectangleF)
 
                         strMesh = gDEF_MESH_NAME1.Trim() & "-" & CStr(pDEF_PICBOX_MASU - PaintX - 1).Trim() & CStr(PaintY).Trim()
                         g.DrawLine(Pen_M, CInt(X_St), CInt(Y_St), CInt(X_Ed), CInt(Y_St))
@@ -378,6 +385,10 @@ Public Class frm_SetupMesh3
 
             'Graphicsオブジェクトを破棄する
             g.Dispose()
+            Pen_M.Dispose()
+            Brush_M.Dispose()
+            FONT_H.Dispose()
+            FONT_S.Dispose()
             PictureBox1.Refresh()
 
         Catch ex As Exception
@@ -408,9 +419,13 @@ Public Class frm_SetupMesh3
             Dim strMesh As String
             '描画先とするImageオブジェクトを作成する
             Dim Pen_M As New Pen(Color.Black, 0.1)
+            Dim Brush_M As New SolidBrush(Color.FromArgb(128, Color.Red))
             Dim canvas As New Bitmap(PictureBox2.Width, PictureBox2.Height)
             'ImageオブジェクトのGraphicsオブジェクトを作成する
+            ' The previous drawing is released once the new one is shown.
+            Dim oldImg As Image = PictureBox2.Image
             PictureBox2.Image = canvas
+            If oldImg IsNot Nothing Then oldImg.Dispose()
             Dim g As Graphics = Graphics.FromImage(PictureBox2.Image)
             g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
 
@@ -488,7 +503,7 @@ Public Class frm_SetupMesh3
                     If pMeshCodeOnOff3(PictureX, PictureY) = 1 Then
                         '四角を描画する
                         myRectangleF = New RectangleF(CSng(X_St3), CSng(Y_St3), CSng(X_Ed3 - X_St3), CSng(Y_Ed3 - Y_St3))
-                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                        g.FillRectangle(Brush_M, myRectangleF)
                         ' pMesh_Now_Code is "####-##", so appending the two digits gives a
                         ' "####-####" entry. Cells are visited row by row from the top, which
                         ' fixes the list order.
@@ -503,7 +518,7 @@ Public Class frm_SetupMesh3
                     ElseIf pMeshCodeOnOff3(PictureX, PictureY) = 2 Then
                         '四角を描画する
                         myRectangleF = New RectangleF(CSng(X_St3), CSng(Y_St3), CSng(X_Ed3 - X_St3), CSng(Y_Ed3 - Y_St3))
-                        g.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.Red)), myRectangleF)
+                        g.FillRectangle(Brush_M, myRectangleF)
                         strMesh = pMesh_Now_Code.Trim & CStr(pDEF_PICBOX_MASU3 - PictureX - 1).Trim & CStr(PictureY).Trim
                         If aPutList = 1 Then ListBox1.Items.Add(strMesh.Trim)
 
@@ -524,6 +539,11 @@ Public Class frm_SetupMesh3
             Next
             'Graphicsオブジェクトを破棄する
             g.Dispose()
+            Pen_M.Dispose()
+            Brush_M.Dispose()
+            FONT_H.Dispose()
+            FONT_S.Dispose()
+            newFont.Dispose()
             PictureBox2.Refresh()
             '====
             If aPutList = 1 Then
@@ -565,7 +585,8 @@ Public Class frm_SetupMesh3
                 X_Ed_D = X_St_D + X_Wide
                 For N = 0 To (pDEF_PICBOX_MASU - 1)
                     'マウスポインタの位置がイメージ内のときの処理
-                    If X_St_D <= X And X <= X_Ed_D And Y_St_D <= Y And Y <= Y_Ed_D Then
+                    ' The far bounds are exclusive, so a point on a shared line hits one cell.
+                    If X_St_D <= X And X < X_Ed_D And Y_St_D <= Y And Y < Y_Ed_D Then
                         '
                         Array.Clear(pMeshCodeOnOff3, 0, pMeshCodeOnOff3.Length) '３次メッシュOn/Off Code
                         pMesh_Now_Code = gDEF_MESH_NAME1.Trim() & "-" & CStr(pDEF_PICBOX_MASU - M - 1).Trim() & CStr(N).Trim()
@@ -619,7 +640,8 @@ Public Class frm_SetupMesh3
                 X_Ed_D = X_St_D + X_Wide
                 For N = 0 To (pDEF_PICBOX_MASU3 - 1)
                     'マウスポインタの位置がイメージ内のときの処理
-                    If X_St_D <= X And X <= X_Ed_D And Y_St_D <= Y And Y <= Y_Ed_D Then
+                    ' The far bounds are exclusive, so a point on a shared line toggles one cell.
+                    If X_St_D <= X And X < X_Ed_D And Y_St_D <= Y And Y < Y_Ed_D Then
                         '
                         pMesh_Now_Code3 = pMesh_Now_Code.Trim() & CStr(pDEF_PICBOX_MASU3 - M - 1).Trim() & CStr(N).Trim()
                         ' An unmarked cell becomes 2 (new). A marked one becomes 0, and its first
@@ -769,6 +791,7 @@ Public Class frm_SetupMesh3
                             Exit For
                         End If
                     Next
+                    If strMesh1.Trim & "-" & strMesh2.Trim <> pMesh_Now_Code.Trim Then Flg = 0
                     If Flg = 0 Then
                         If strMesh.IndexOf("-") < 0 Then
                             MessageBox.Show("正しく3次メッシュ番号(########)を入力してください。", "メッシュ番号入力設定", MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -783,9 +806,9 @@ Public Class frm_SetupMesh3
 
                     strMesh = strMesh1.Trim() & "-" & strMesh2.Trim() & strMesh3.Trim
 
-                    ' Only the last two digits pick the cell, and Init_Mesh3 lists it under the
-                    ' current pMesh_Now_Code, so the typed middle two digits take part in no
-                    ' check. A non-digit makes CInt throw, and the Catch drops the input without a
+                    ' The last two digits pick the cell, and Init_Mesh3 lists it under the current
+                    ' pMesh_Now_Code, so the typed code must belong to that second-order cell. A
+                    ' non-digit makes CInt throw, and the Catch drops the input without a
                     ' message.
                     PictureX = pDEF_PICBOX_MASU3 - CInt(strMesh3.Substring(0, 1)) - 1
                     PictureY = CInt(strMesh3.Substring(1, 1))
@@ -824,6 +847,7 @@ Public Class frm_SetupMesh3
                             Exit For
                         End If
                     Next
+                    If strMesh1.Trim & "-" & strMesh2.Trim <> pMesh_Now_Code.Trim Then Flg = 0
                     If Flg = 0 Then
                         If strMesh.IndexOf("-") < 0 Then
                             MessageBox.Show("正しく3次メッシュ番号(########)を入力してください。", "メッシュ番号入力設定", MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -861,8 +885,10 @@ Public Class frm_SetupMesh3
                     lblMeshNo.Text = pMesh_Now_Code3.Trim
 
                 End If
-                ' The typed code reaches gLoad_MeshData3 only at the next grid click, Save or Set,
-                ' which merge ListBox1 back.
+                ' The typed code joins gLoad_MeshData3 at once, as a grid click's does, so a change
+                ' of second-order cell keeps it.
+                If gLoad_MeshData3 Is Nothing Then ReDim gLoad_MeshData3(-1)
+                If Array.IndexOf(gLoad_MeshData3, pMesh_Now_Code3.Trim) < 0 Then gLoad_MeshData3 = gLoad_MeshData3.Concat({pMesh_Now_Code3.Trim}).ToArray()
                 Call Init_Mesh3(1)
 
             Catch ex As Exception
@@ -968,20 +994,21 @@ Public Class frm_SetupMesh3
         Dim message As String
         Application.DoEvents()
         Try
-            Array.Clear(pMeshCodeOnOff, 0, pMeshCodeOnOff.Length) 'メッシュデータの初期化
-            Array.Clear(pMeshCodeOnOff3, 0, pMeshCodeOnOff3.Length) 'メッシュデータの初期化
+            ' The file's codes are marked on a grid of their own, a digit check only; the grids
+            ' shown are rebuilt from gLoad_MeshData3 once the load has passed.
+            Dim wOnOff3(pDEF_PICBOX_MASU3, pDEF_PICBOX_MASU3) As Integer
 
             'Grid_DataをPictureBox上に設定する
             Dim Enc = Encoding.GetEncoding(932)
-            ' gLoad_MeshData3 is replaced before validation, so a rejected line leaves it holding
-            ' the raw file lines.
-            gLoad_MeshData3 = File.ReadAllLines(pMesh_CSV_File3, Enc)
+            ' gLoad_MeshData3 is replaced only after every line has passed, so a rejected line
+            ' leaves it as it was.
+            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File3, Enc)
 
             Dim i As Integer
             Dim Mesh1 As Integer, Mesh2 As Integer
             Dim strMesh As String, strMesh1 As String, strMesh2 As String, strMesh3 As String
-            For i = 0 To gLoad_MeshData3.Length - 1
-                strMesh = gLoad_MeshData3(i).Trim()
+            For i = 0 To wLoad_Data.Length - 1
+                strMesh = wLoad_Data(i).Trim()
 
                 'Mesh_Check
                 If strMesh.Length < 8 Then
@@ -1003,7 +1030,7 @@ Public Class frm_SetupMesh3
                         ' 8-character lines are stored as "####-####". 9-character lines are kept
                         ' as read.
                         strMesh = strMesh1.Trim & "-" & strMesh2.Trim & strMesh3.Trim
-                        gLoad_MeshData3(i) = strMesh.Trim
+                        wLoad_Data(i) = strMesh.Trim
                     ElseIf strMesh.Length = 9 Then
                         '2014-10-10
                         strMesh1 = strMesh.Substring(0, 4)
@@ -1017,12 +1044,11 @@ Public Class frm_SetupMesh3
                         strMesh3 = strMesh.Substring(6, 2)
 
                         strMesh = strMesh1.Trim & "-" & strMesh2.Trim & strMesh3.Trim
-                        gLoad_MeshData3(i) = strMesh.Trim
+                        wLoad_Data(i) = strMesh.Trim
                     End If
 
-                    ' Init_Mesh2 below clears both grids and re-marks them from gLoad_MeshData3,
-                    ' so these marks only serve as a digit check. pMesh_Now_Code3 ends as the last
-                    ' matching code.
+                    ' Init_Mesh2 below rebuilds both grids from gLoad_MeshData3, so these marks
+                    ' only serve as a digit check. pMesh_Now_Code3 ends as the last matching code.
                     If strMesh1.Trim = gDEF_MESH_NAME1.Trim() Then
                         Mesh1 = pDEF_PICBOX_MASU3 - CInt(strMesh3.Substring(0, 1)) - 1
                         Mesh2 = CInt(strMesh3.Substring(1, 1))
@@ -1032,7 +1058,7 @@ Public Class frm_SetupMesh3
                             Exit Sub
                         End If
 
-                        pMeshCodeOnOff3(Mesh1, Mesh2) = 1
+                        wOnOff3(Mesh1, Mesh2) = 1
                         pMesh_Now_Code3 = strMesh
                         lblMeshNo.Text = pMesh_Now_Code3.Trim
                     End If
@@ -1041,6 +1067,7 @@ Public Class frm_SetupMesh3
             Next
 
             ' Set only once every line has passed.
+            gLoad_MeshData3 = wLoad_Data
             gDEF_MESH_TYPE = 3
             '
             Call Init_Mesh2()
@@ -1087,6 +1114,7 @@ Public Class frm_SetupMesh3
         End If
 
         '■保存フォルダを作る。
+        Dim strMesh_Sw As StreamWriter
         Try
             Dim tmpDirectory As String
             tmpDirectory = ComParam.Get_Directory_Name(pMesh_CSV_File3)
@@ -1094,13 +1122,12 @@ Public Class frm_SetupMesh3
                 Call IO.Directory.CreateDirectory(tmpDirectory)
                 Application.DoEvents()
             End If
+
+            strMesh_Sw = New StreamWriter(pMesh_CSV_File3, False, System.Text.Encoding.GetEncoding(932))
         Catch ex As Exception
             MessageBox.Show("抽出3次メッシュの保に失敗しました。", "抽出メッシュ・データの保存", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            Exit Sub
         End Try
-
-        '
-        Dim strMesh_Sw As StreamWriter
-        strMesh_Sw = New StreamWriter(pMesh_CSV_File3, False, System.Text.Encoding.GetEncoding(932))
 
         Dim tmpLineData As String
         Dim i As Integer, MeshCount As Integer = 0
@@ -1163,6 +1190,11 @@ Public Class frm_SetupMesh3
             '
         Catch ex As Exception
             MessageBox.Show("抽出3次メッシュの保存に失敗しました。", "抽出メッシュ・データの保存", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            ' The file is released; a second failure while closing is ignored.
+            Try
+                If strMesh_Sw IsNot Nothing Then strMesh_Sw.Close()
+            Catch exx As Exception
+            End Try
         End Try
     End Sub
 
@@ -1304,8 +1336,6 @@ Public Class frm_SetupMesh3
         Array.Clear(pMeshCodeOnOff3, 0, pMeshCodeOnOff3.Length) 'メッシュデータの初期化
 
         Application.DoEvents()
-        ' If the snapshot cannot be read, the error is swallowed and the edited gLoad_MeshData3
-        ' stays as it is.
         Call Load_Mesh_Data()
 
         Close()
@@ -1421,23 +1451,9 @@ Public Class frm_SetupMesh3
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub Save_Mesh_Data()
-        Try
-            ' Shift_JIS text with one code per line, despite the .BIN name. Any failure is
-            ' ignored.
-            Dim zFileName As String = ComParam.Get_UserPath() & "\RAP_Temp.BIN"
-            Dim strMesh3_Sw As StreamWriter
-            strMesh3_Sw = New StreamWriter(zFileName, False, System.Text.Encoding.GetEncoding(932))
-
-            Dim i As Integer
-            ' Throws when gLoad_MeshData3 is Nothing, so it is only called after a Nothing check.
-            For i = 0 To gLoad_MeshData3.Length - 1
-                strMesh3_Sw.WriteLine(gLoad_MeshData3(i).Trim)
-            Next
-            strMesh3_Sw.Close()
-            strMesh3_Sw = Nothing
-
-        Catch ex As Exception
-        End Try
+        ' A copy kept in the form, Nothing included. Grid clicks blank entries of
+        ' gLoad_MeshData3 in place, so the array itself is copied.
+        pSave_MeshData3 = gLoad_MeshData3?.Clone()
     End Sub
 
     ''' <summary>
@@ -1445,15 +1461,8 @@ Public Class frm_SetupMesh3
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub Load_Mesh_Data()
-        Try
-            Dim zFileName As String = ComParam.Get_UserPath() & "\RAP_Temp.BIN"
-            Dim Enc = Encoding.GetEncoding(932)
-            ' Replaces gLoad_MeshData3 with the snapshot lines. When reading fails it is left
-            ' untouched.
-            gLoad_MeshData3 = File.ReadAllLines(zFileName, Enc)
-
-        Catch ex As Exception
-        End Try
+        ' Replaces gLoad_MeshData3 with the snapshot.
+        gLoad_MeshData3 = pSave_MeshData3
     End Sub
 
 End Class
