@@ -11,8 +11,7 @@ Public Class clsComParameter
 		' UBound above 0 means at least two processes share this name, this one included.
 		If UBound(Process.GetProcessesByName((Process.GetCurrentProcess.ProcessName))) > 0 Then
 			MessageBox.Show("既に起動しています。", "多重起動", MessageBoxButtons.OK, MessageBoxIcon.Information)
-			' Every other copy is ended and this one is kept, because its own Id is excluded.
-			KillProcessList((Process.GetCurrentProcess.ProcessName), Process.GetCurrentProcess.Id)
+			' The copy already running is left alone; -1 tells this new copy to quit.
 			iResult = -1
 		End If
 

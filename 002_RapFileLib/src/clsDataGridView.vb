@@ -17,10 +17,9 @@ Public Class clsDataGridView
         DataGridView1.Rows.Clear()
         System.Windows.Forms.Application.DoEvents()
 
-        ' This needs a row at index 0 after the clear. Only the new-row placeholder can supply it,
-        ' and that row exists only while AllowUserToAddRows is True, which is turned off below.
-        ' Without it this line throws outside any handler.
-        DataColumn1 = DataGridView1(0, 0).OwningColumn
+        ' The number column is taken from the columns, so a grid without rows, as on a second call
+        ' after AllowUserToAddRows is turned off below, works too.
+        DataColumn1 = DataGridView1.Columns(0)
         Dim SortOrder As System.ComponentModel.ListSortDirection = System.ComponentModel.ListSortDirection.Ascending
 
         ' Checks Whether the specified Column is Sorted or not.

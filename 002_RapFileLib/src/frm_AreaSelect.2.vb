@@ -720,6 +720,8 @@ saki1:
                 Next
 
             End If
+            ' A stop confirmed during the slices ends the days as well.
+            If p_IntruptFlag = 1 Then Exit For
 
             ' pTime_Dt covers one day's file, including all of its slices.
             pTime_Dt = Date.Now - pTime_Start
@@ -729,7 +731,8 @@ saki1:
             Application.DoEvents()
         Next
         '時系列の最終出力
-        p_IntruptFlag = 0
+        ' A stopped run writes no time series and ends with the stop message.
+        If p_IntruptFlag = 1 Then GoTo saki2
         mojix = 0
         Dim pEnd_Time As Integer = pPos_End - pPos_Start + 1
         ' The same condition as the per-slice skip: no parsed coordinate with output type 0.
@@ -788,7 +791,7 @@ saki2:
         lblMsg02.Text = String.Format("処理時間は{0}秒です。", CInt(pTime_Dt.TotalSeconds))
 
         Application.DoEvents()
-        If chkStop.Checked = True Then
+        If chkStop.Checked = True And p_IntruptFlag = 0 Then
             Me.TopMost = False
             Application.DoEvents()
             If MessageBox.Show("中止してよろしいですか？", "中止確認" _

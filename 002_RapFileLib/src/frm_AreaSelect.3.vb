@@ -60,6 +60,9 @@ Partial Public Class frm_AreaSelect
         Me.Close()
     End Sub
     Private Sub cmbOutType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOutType.SelectedIndexChanged
+        ' Every type uses the date and area entry; the mesh type below disables what it does not.
+        GroupBox1.Enabled = True
+        GroupBox2.Enabled = True
         If cmbOutType.SelectedIndex = 0 Then 'DataBase
             txtDIdo.Visible = False
             txtDKeido.Visible = False

@@ -45,7 +45,7 @@ Partial Public Class frm_AreaSelect
         ' &H112 is WM_SYSCOMMAND and &HF060 is SC_CLOSE, so the title-bar close button, the system
         ' menu Close and Alt+F4 are swallowed here. Every other message must still reach the base
         ' class, or the form stops painting and responding.
-        If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
+        If m.Msg = &H112 AndAlso m.WParam.ToInt32 = &HF060 Then
             ' Do notthing - if someone tries to close
         Else
             MyBase.WndProc(m)

@@ -14,7 +14,7 @@ Public Class frm_IdoKeido
     ''' <remarks></remarks>
     Protected Overrides Sub WndProc(ByRef m As Message)
         '閉じるボタンを無効にする
-        If m.Msg = &H112 And m.WParam.ToInt32 = &HF060 Then
+        If m.Msg = &H112 AndAlso m.WParam.ToInt32 = &HF060 Then
         Else
             '通常処理
             MyBase.WndProc(m)
@@ -389,8 +389,8 @@ Public Class frm_IdoKeido
         End Try
         Try
             Me.lblMsg1.Text = ""
-            If Me.lblIdoSt.Text.Trim <> "*" And Me.lblIdoEd.Text.Trim <> "*" Then
-                If CDbl(Me.lblIdoSt.Text.Trim) < CDbl(Me.lblIdoEd.Text.Trim) Then
+            If Me.txtIdoSt.Text.Trim <> "*" And Me.txtIdoEd.Text.Trim <> "*" Then
+                If CDbl(Me.txtIdoSt.Text.Trim) < CDbl(Me.txtIdoEd.Text.Trim) Then
                     Me.lblMsg1.Text = "緯度の設定が正しくありません。"
                     txtIdoSt.Focus()
                     pRtn = -6
@@ -401,8 +401,8 @@ Public Class frm_IdoKeido
         End Try
         Try
             Me.lblMsg1.Text = ""
-            If Me.lblKeidoSt.Text.Trim <> "*" And Me.lblKeidoEd.Text.Trim <> "*" Then
-                If CDbl(Me.lblKeidoSt.Text.Trim) > CDbl(Me.lblKeidoEd.Text.Trim) Then
+            If Me.txtKeidoSt.Text.Trim <> "*" And Me.txtKeidoEd.Text.Trim <> "*" Then
+                If CDbl(Me.txtKeidoSt.Text.Trim) > CDbl(Me.txtKeidoEd.Text.Trim) Then
                     Me.lblMsg1.Text = "経度の設定が正しくありません。"
                     txtKeidoSt.Focus()
                     pRtn = -7

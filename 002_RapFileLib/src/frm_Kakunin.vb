@@ -13,7 +13,7 @@ Public Class frm_Kakunin
             Return
         End If
         '閉じるボタン・Alt + F4も無効とする
-        If m.Msg = WM_SYSCOMMAND And m.WParam.ToInt32() = &HF060 Then
+        If m.Msg = WM_SYSCOMMAND AndAlso m.WParam.ToInt32() = &HF060 Then
             Return
         End If
 
@@ -95,7 +95,8 @@ Public Class frm_Kakunin
             Try
                 ' Round up so a partial block still counts. For example, 80 cells with a divisor
                 ' of 30 gives Int(2.67) = 2, and 80 Mod 30 = 20, so the count becomes 3. A zero or
-                ' non-numeric value throws, and the catch leaves the count text empty.
+                ' non-numeric value throws, and the catch leaves the count text empty and refuses
+                ' OK.
                 iKeidoCnt = Int(gtxtKeidoCnt / glblDKeido)      ' 格子数(経度)
                 If CInt(gtxtKeidoCnt) Mod CInt(glblDKeido) > 0 Then
                     iKeidoCnt += 1
@@ -108,7 +109,7 @@ Public Class frm_Kakunin
                 ' column per block.
                 lblIdoKeidoCnt.Text = CStr(iKeidoCnt * iIdoCnt).Trim + "ファイル作成されます。"
             Catch ex As Exception
-                ' ここはから
+                pParam_NG = -1
             End Try
         ElseIf glblOutTypeIdx = 3 Then
             lblIdo.Visible = False
@@ -187,14 +188,18 @@ Public Class frm_Kakunin
         End Try
 
         ' Only the start date is compared with the range stored in the DATA file. The end date is
-        ' not checked here.
-        If gDATA_DateSt <= CDate(glblDateSt.Trim) And CDate(glblDateSt.Trim) <= gDATA_DateEd Then
-            ' OK
-        Else
-            ' 対象なし
-            lblDateMsg.Text = "抽出する日付が見つかりません。"
+        ' not checked here. A start date that is no date was reported above.
+        Try
+            If gDATA_DateSt <= CDate(glblDateSt.Trim) And CDate(glblDateSt.Trim) <= gDATA_DateEd Then
+                ' OK
+            Else
+                ' 対象なし
+                lblDateMsg.Text = "抽出する日付が見つかりません。"
+                pParam_NG = -1
+            End If
+        Catch exx As Exception
             pParam_NG = -1
-        End If
+        End Try
 
         ' 緯度:1次メッシュ切り出し範囲
         lblIdoSt.Text = glblIdoSt.Trim          '35.66666666666667

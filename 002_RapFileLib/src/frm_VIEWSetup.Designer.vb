@@ -100,7 +100,7 @@ Partial Class frm_VIEWSetup
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(77, 12)
         Me.Label3.TabIndex = 2
-        Me.Label3.Text = "開始日付時刻"
+        Me.Label3.Text = "終了日付時刻"
         '
         'Label4
         '

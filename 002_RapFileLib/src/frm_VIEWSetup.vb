@@ -5,7 +5,7 @@ Public Class frm_VIEWSetup
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' Swallows WM_SYSCOMMAND with SC_CLOSE so the title-bar close box and Alt+F4 do nothing;
         ' only the two buttons close the form, and each sets gOk_CancelFlag first.
-        If m.Msg = &H112 And m.WParam.ToInt32() = &HF060 Then
+        If m.Msg = &H112 AndAlso m.WParam.ToInt32() = &HF060 Then
             '閉じるボタンの機能を無効にする
         Else
             MyBase.WndProc(m)

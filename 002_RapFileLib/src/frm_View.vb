@@ -12,7 +12,7 @@ Public Class frm_View
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' The title-bar close is disabled like the sibling forms; 閉じる closes the form.
-        If m.Msg = &H112 And m.WParam.ToInt32() = &HF060 Then
+        If m.Msg = &H112 AndAlso m.WParam.ToInt32() = &HF060 Then
         Else
             MyBase.WndProc(m)
         End If

@@ -19,7 +19,7 @@ Public Class frm_main
         ' 閉じるボタンを押した時の処理
         ' ========================================================================================================
         ' Syatem Menuクリック
-        If m.Msg = WM_SYSCOMMAND And _
+        If m.Msg = WM_SYSCOMMAND AndAlso _
                 m.WParam.ToInt32() = SC_CLOSE Then
 
             Return
@@ -185,6 +185,7 @@ Public Class frm_main
         Me.WindowState = FormWindowState.Normal
         Me.ShowInTaskbar = True
         Me.Visible = True
+        iBox.Dispose()
     End Sub
     '
     ' ***************************************************************
@@ -224,6 +225,7 @@ Public Class frm_main
         Me.WindowState = FormWindowState.Normal
         Me.ShowInTaskbar = True
         Me.Visible = True
+        iBox.Dispose()
     End Sub
     '
     ' ***************************************************************

@@ -40,6 +40,32 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DisplayAndExtractionWindowsAreReleasedOnceClosed()
+        Install()
+        Dim shown As New List(Of Form)
+        Watch_Forms(
+            Function(forms)
+                For Each f As Form In forms
+                    If (TypeOf f Is frm_View OrElse TypeOf f Is frm_AreaSelect) AndAlso Is_Shown(f) AndAlso Not shown.Contains(f) Then
+                        shown.Add(f)
+                        f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                    End If
+                Next
+                Return shown.Count = 2
+            End Function)
+        ' Under Mono the main window loads again when it comes back from a dialog, with its trial
+        ' warning each time.
+        Using f As New frm_main()
+            Answer_Boxes("OK", 3)
+            f.Show()
+            Ctl(Of Button)(f, "Button2").PerformClick()
+            Ctl(Of Button)(f, "Button3").PerformClick()
+        End Using
+        Assert.Equal(2, shown.Count)
+        Assert.All(shown, Sub(w) Assert.True(w.IsDisposed))
+    End Sub
+
     ' In the program's domain: closes the trial warning box, then keeps the main window's title
     ' and closes the main window.
     Private Shared Sub Close_Box_Then_Main()
