@@ -932,7 +932,7 @@ Public Class RapFileControl
                     Application.DoEvents()
                     ' Checked after DoEvents, so a stop requested by a queued UI event takes
                     ' effect on the next row. The partial file is still closed below.
-                    If mocComParameter.gEXEC_Stop_Flag = True Then
+                    If modComParameter.gEXEC_Stop_Flag = True Then
                         Exit For
                     End If
 
@@ -982,7 +982,7 @@ Public Class RapFileControl
 
                     Next j
 
-                    If mocComParameter.gEXEC_Stop_Flag = True Then
+                    If modComParameter.gEXEC_Stop_Flag = True Then
                         ' Exit Function returns the implicit function value, which is 0 here, not
                         ' vRet.
                         Exit Function
@@ -1115,7 +1115,7 @@ Public Class RapFileControl
 
                     vKeido_Idx_Start = vKeido_Idx_Start + gDKeidoCnt
 
-                    If mocComParameter.gEXEC_Stop_Flag = True Then
+                    If modComParameter.gEXEC_Stop_Flag = True Then
                         Exit Function
                     End If
                 Next j
@@ -1283,7 +1283,7 @@ Public Class RapFileControl
                 vStream = Nothing
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -1413,7 +1413,7 @@ Public Class RapFileControl
 
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -1575,7 +1575,7 @@ Public Class RapFileControl
                 vStream = Nothing
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -1707,7 +1707,7 @@ Public Class RapFileControl
                 End If
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -1869,7 +1869,7 @@ Public Class RapFileControl
                 vStream = Nothing
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -2001,7 +2001,7 @@ Public Class RapFileControl
                 End If
 
                 Application.DoEvents()
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit For
                 End If
             Next i
@@ -2202,7 +2202,7 @@ Public Class RapFileControl
 
                 vKeido_Idx_Start = vKeido_Idx_Start + gDKeidoCnt
 
-                If mocComParameter.gEXEC_Stop_Flag = True Then
+                If modComParameter.gEXEC_Stop_Flag = True Then
                     Exit Function
                 End If
             Next j
@@ -2305,7 +2305,7 @@ Public Class RapFileControl
 
         '-------------------------
 
-        If aOutType = 3 And mocComParameter.gDEF_MESH_TYPE = 1 Then
+        If aOutType = 3 And modComParameter.gDEF_MESH_TYPE = 1 Then
             ' Output happens only when aOutType is 3 and gDEF_MESH_TYPE is 1, 2 or 3. Any other
             ' combination writes nothing and returns 0.
             Dim vDate As String
@@ -2397,7 +2397,7 @@ Public Class RapFileControl
 
                         ' A block is written only when its 4-digit code occurs among the loaded
                         ' mesh list. Blocks outside the list produce no file.
-                        If Me.Select_Mesh1(vMesh1, mocComParameter.gLoad_MeshData1) = True Then
+                        If Me.Select_Mesh1(vMesh1, modComParameter.gLoad_MeshData1) = True Then
                             gKeidoDataSt_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_Start) + Me.gKeido_Dt_MESH * 0.5
                             gIdoDataSt_DEF_MESH1 = Me.gIdo_XYData_MESH(vIdo_Idx_Start) - Me.gIdo_Dt_MESH * 0.5
                             gKeidoDataEd_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_End) + Me.gKeido_Dt_MESH * 0.5
@@ -2451,7 +2451,7 @@ Public Class RapFileControl
                                 Next jj
                                 ' Stopping here ends the rows of this block only. The outer block
                                 ' loops continue and still write their files.
-                                If mocComParameter.gEXEC_Stop_Flag = True Then
+                                If modComParameter.gEXEC_Stop_Flag = True Then
                                     Exit For
                                 End If
                             Next ii
@@ -2475,7 +2475,7 @@ Public Class RapFileControl
 
             '---------------------------
 
-        ElseIf aOutType = 3 And mocComParameter.gDEF_MESH_TYPE = 2 Then
+        ElseIf aOutType = 3 And modComParameter.gDEF_MESH_TYPE = 2 Then
             Dim vDate As String
             Dim vOutFileName As String
             Dim vBase_Path As String
@@ -2562,7 +2562,7 @@ Public Class RapFileControl
 
                         ' Block selection still uses the 4-digit block code. The 6-digit cell
                         ' codes are filtered cell by cell below.
-                        If Me.Select_Mesh1(vMesh2, mocComParameter.gLoad_MeshData2) = True Then
+                        If Me.Select_Mesh1(vMesh2, modComParameter.gLoad_MeshData2) = True Then
                             gKeidoDataSt_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_Start) + Me.gKeido_Dt_MESH * 0.5
                             gIdoDataSt_DEF_MESH1 = Me.gIdo_XYData_MESH(vIdo_Idx_Start) - Me.gIdo_Dt_MESH * 0.5
                             gKeidoDataEd_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_End) + Me.gKeido_Dt_MESH * 0.5
@@ -2584,7 +2584,7 @@ Public Class RapFileControl
                                         ' The same Select_Mesh2 filter is applied in both header
                                         ' rows and in the data row. Header columns and values stay
                                         ' aligned only while all three loops filter identically.
-                                        If Me.Select_Mesh2(vMesh_Data, mocComParameter.gLoad_MeshData2) = True Then
+                                        If Me.Select_Mesh2(vMesh_Data, modComParameter.gLoad_MeshData2) = True Then
                                             vWriteStream.Write("," + vMesh_Data.Trim)
                                         End If
                                     Next jj
@@ -2597,7 +2597,7 @@ Public Class RapFileControl
                                         vMesh1_pos1 = Me.Convert_Mesh2(vIdo_Idx_Start, vIdo_Idx_End, vKeido_Idx_Start, vKeido_Idx_End, ii, jj)
                                         vMesh_Data = vMesh2.Trim + vMesh1_pos1.Trim
 
-                                        If Me.Select_Mesh2(vMesh_Data, mocComParameter.gLoad_MeshData2) = True Then
+                                        If Me.Select_Mesh2(vMesh_Data, modComParameter.gLoad_MeshData2) = True Then
                                             vWriteStream.Write("," + String.Format("{0:###0.######0}", Me.gIdo_XYData_MESH(ii)).Trim)
                                         End If
                                     Next jj
@@ -2611,7 +2611,7 @@ Public Class RapFileControl
                                         vMesh1_pos1 = Me.Convert_Mesh2(vIdo_Idx_Start, vIdo_Idx_End, vKeido_Idx_Start, vKeido_Idx_End, ii, jj)
                                         vMesh_Data = vMesh2.Trim + vMesh1_pos1.Trim
 
-                                        If Me.Select_Mesh2(vMesh_Data, mocComParameter.gLoad_MeshData2) = True Then
+                                        If Me.Select_Mesh2(vMesh_Data, modComParameter.gLoad_MeshData2) = True Then
                                             vWriteStream.Write("," + String.Format("{0:###0.######0}", Me.gKeido_XYData_MESH(jj)).Trim)
                                         End If
                                     Next jj
@@ -2625,7 +2625,7 @@ Public Class RapFileControl
                                     vMesh1_pos1 = Me.Convert_Mesh2(vIdo_Idx_Start, vIdo_Idx_End, vKeido_Idx_Start, vKeido_Idx_End, ii, jj)
                                     vMesh_Data = vMesh2.Trim + vMesh1_pos1.Trim
 
-                                    If Me.Select_Mesh2(vMesh_Data, mocComParameter.gLoad_MeshData2) = True Then
+                                    If Me.Select_Mesh2(vMesh_Data, modComParameter.gLoad_MeshData2) = True Then
                                         Me.gIdoDataCenter_MESH2 = Me.gIdo_XYData_MESH(ii)
                                         Me.gKeidoDataCenter_MESH2 = Me.gKeido_XYData_MESH(jj)
 
@@ -2633,7 +2633,7 @@ Public Class RapFileControl
                                         vWriteStream.Write("," + Me.gRain_Data(vIdo_IdxZanBan, vKeido_IdxZanBan).ToString.Trim)
                                     End If
                                 Next jj
-                                If mocComParameter.gEXEC_Stop_Flag = True Then
+                                If modComParameter.gEXEC_Stop_Flag = True Then
                                     Exit For
                                 End If
                             Next ii
@@ -2656,7 +2656,7 @@ Public Class RapFileControl
 
             '---------------------------
 
-        ElseIf aOutType = 3 And mocComParameter.gDEF_MESH_TYPE = 3 Then
+        ElseIf aOutType = 3 And modComParameter.gDEF_MESH_TYPE = 3 Then
 
             Dim vDate As String
             Dim vOutFileName As String
@@ -2743,7 +2743,7 @@ Public Class RapFileControl
 
                         vOutFileName = vBase_Path + "\" + vMesh3.Trim + ".CSV"
 
-                        If Me.Select_Mesh1(vMesh3, mocComParameter.gLoad_MeshData3) = True Then
+                        If Me.Select_Mesh1(vMesh3, modComParameter.gLoad_MeshData3) = True Then
                             gKeidoDataSt_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_Start) + Me.gKeido_Dt_MESH * 0.5
                             gIdoDataSt_DEF_MESH1 = Me.gIdo_XYData_MESH(vIdo_Idx_Start) - Me.gIdo_Dt_MESH * 0.5
                             gKeidoDataEd_DEF_MESH1 = Me.gKeido_XYData_MESH(vKeido_Idx_End) + Me.gKeido_Dt_MESH * 0.5
@@ -2766,7 +2766,7 @@ Public Class RapFileControl
                                         ' Cells are kept by their full 8-digit code: block code,
                                         ' then the Convert_Mesh2 pair, then the Convert_Mesh3
                                         ' pair. All three row loops must use the same filter.
-                                        If Me.Select_Mesh3(vMesh_Data, mocComParameter.gLoad_MeshData3) = True Then
+                                        If Me.Select_Mesh3(vMesh_Data, modComParameter.gLoad_MeshData3) = True Then
                                             vWriteStream.Write("," + vMesh_Data.Trim)
                                         End If
                                     Next jj
@@ -2780,7 +2780,7 @@ Public Class RapFileControl
 
                                         vMesh_Data = vMesh3.Trim + vMesh1_pos1.Trim + vMesh1_pos2.Trim
 
-                                        If Me.Select_Mesh3(vMesh_Data, mocComParameter.gLoad_MeshData3) = True Then
+                                        If Me.Select_Mesh3(vMesh_Data, modComParameter.gLoad_MeshData3) = True Then
                                             vWriteStream.Write("," + String.Format("{0:###0.######0}", Me.gIdo_XYData_MESH(ii)).Trim)
                                         End If
                                     Next jj
@@ -2797,7 +2797,7 @@ Public Class RapFileControl
 
                                         vMesh_Data = vMesh3.Trim + vMesh1_pos1.Trim + vMesh1_pos2.Trim
 
-                                        If Me.Select_Mesh3(vMesh_Data, mocComParameter.gLoad_MeshData3) = True Then
+                                        If Me.Select_Mesh3(vMesh_Data, modComParameter.gLoad_MeshData3) = True Then
                                             vWriteStream.Write("," + String.Format("{0:###0.######0}", Me.gKeido_XYData_MESH(jj)).Trim)
                                         End If
                                     Next jj
@@ -2816,7 +2816,7 @@ Public Class RapFileControl
                                     vMesh_Data = vMesh3.Trim + vMesh1_pos1.Trim + vMesh1_pos2.Trim
 
 
-                                    If Me.Select_Mesh3(vMesh_Data, mocComParameter.gLoad_MeshData3) = True Then
+                                    If Me.Select_Mesh3(vMesh_Data, modComParameter.gLoad_MeshData3) = True Then
                                         Me.gIdoDataCenter_MESH3 = Me.gIdo_XYData_MESH(ii)
                                         Me.gKeidoDataCenter_MESH3 = Me.gKeido_XYData_MESH(jj)
 
@@ -2824,7 +2824,7 @@ Public Class RapFileControl
                                         vWriteStream.Write("," + Me.gRain_Data(vIdo_IdxZanBan, vKeido_IdxZanBan).ToString.Trim)
                                     End If
                                 Next jj
-                                If mocComParameter.gEXEC_Stop_Flag = True Then
+                                If modComParameter.gEXEC_Stop_Flag = True Then
                                     Exit For
                                 End If
                             Next ii
@@ -2961,7 +2961,7 @@ Public Class RapFileControl
     Public Function Get_UserPath() As String
         ' Per-user folder under ApplicationData\MISSION\<gAppName_String>, created on first use.
         ' It holds cmdrap.txt and the decoder executable.
-        Dim ret As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\MISSION\" + mocComParameter.gAppName_String
+        Dim ret As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\MISSION\" + modComParameter.gAppName_String
 
         If Directory.Exists(ret) = False Then
             System.IO.Directory.CreateDirectory(ret)

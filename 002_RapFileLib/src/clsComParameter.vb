@@ -27,7 +27,7 @@ Public Class clsComParameter
         fldrDialog = New OpenFileDialog
 
         CallFileOpenDialog = 0
-        fldrDialog.InitialDirectory = mocComParameter.gStdDir
+        fldrDialog.InitialDirectory = modComParameter.gStdDir
         fldrDialog.Filter = "txt files (*.txt)|*.txt|All files (*.*)|*.*"
         fldrDialog.FilterIndex = 2
         fldrDialog.RestoreDirectory = True
@@ -41,7 +41,7 @@ Public Class clsComParameter
                 aPath = fldrDialog.FileName
                 myStream.Close()
                 ' The next dialog opens in the folder of the file just picked.
-                mocComParameter.gStdDir = Get_Directory_Name(aPath)
+                modComParameter.gStdDir = Get_Directory_Name(aPath)
             End If
 
 
@@ -84,7 +84,7 @@ Public Class clsComParameter
 
 		Dim aPath As String
 
-		aPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\MISSION\" & mocComParameter.gAppName_String
+		aPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\MISSION\" & modComParameter.gAppName_String
 
 		' CreateDirectory also creates MISSION if it is missing.
 		If Directory.Exists(aPath) = False Then

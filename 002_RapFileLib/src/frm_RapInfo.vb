@@ -1,4 +1,4 @@
-Imports RapFileLib.mocComParameter
+Imports RapFileLib.modComParameter
 Imports System.IO
 
 ''' <summary>
@@ -144,7 +144,7 @@ Public Class frm_RapInfo
             '/    pInFile          : RAPファイル名
             '/   [OUTPUT]
             '/    pOutFile         : 一時ファイル名
-            '/    mocComParameter  : 入力データパラメータ設定
+            '/    modComParameter  : 入力データパラメータ設定
             '/--------------------------------------------------------
             '/   出力ファイル設定
             pOutFile = clsRapFile.Get_UserPath() & "\" & "RAP_Temp.CSV"

@@ -1,4 +1,4 @@
-Imports RapFileLib.mocComParameter
+Imports RapFileLib.modComParameter
 
 ''' <summary>
 ''' Dialog for choosing 80 km cells on a map of Japan. Selections live in the arrays
@@ -69,7 +69,7 @@ Public Class frm_SetupMesh
         '------------------------------------------------------------------------------------
         'アプリケーション・バージョンを取得
         '------------------------------------------------------------------------------------
-        Me.Text = mocComParameter.gVersion_String & " [メッシュ指定選択]"
+        Me.Text = modComParameter.gVersion_String & " [メッシュ指定選択]"
 
         '------------------------------------------------------------------------------------
         'ウィンドウを最前面に表示します。
@@ -90,13 +90,13 @@ Public Class frm_SetupMesh
             '----------------------------------------------------
             '読込みファイル名称を設定する。
             '----------------------------------------------------
-            pLoad_FilePath = mocComParameter.ComParam.Get_UserPath & pDEF_MESH_FILE.Trim
-            pMesh_CSV_File = mocComParameter.ComParam.Get_UserPath & pMesh_CSV_File.Trim
+            pLoad_FilePath = modComParameter.ComParam.Get_UserPath & pDEF_MESH_FILE.Trim
+            pMesh_CSV_File = modComParameter.ComParam.Get_UserPath & pMesh_CSV_File.Trim
 
             ' Code page 932 (Shift_JIS) is used for every file this form reads and writes, so the
             ' saved CSV reads back with the same encoding.
             Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            mocComParameter.gDEF_Mesh1Code = System.IO.File.ReadAllLines(pLoad_FilePath, utf8Enc)
+            modComParameter.gDEF_Mesh1Code = System.IO.File.ReadAllLines(pLoad_FilePath, utf8Enc)
             ' Both arrays are indexed in step with gDEF_Mesh1Code. ReDim(Length) makes each of
             ' them one element longer than it.
             ReDim pMeshCodeOnOff(gDEF_Mesh1Code.Length)
@@ -160,10 +160,10 @@ Public Class frm_SetupMesh
     ''' <summary>
     ''' Builds &lt;ApplicationData&gt;\MISSION\&lt;gAppName_String&gt; and creates it if missing.
     ''' Init_Mesh loads img_mapjapan_MESH.jpg from here; the other paths come from
-    ''' mocComParameter.ComParam.Get_UserPath.
+    ''' modComParameter.ComParam.Get_UserPath.
     ''' </summary>
     Private Function Get_UserPath() As String
-        Dim SP As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\MISSION\" & mocComParameter.gAppName_String
+        Dim SP As String = Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\MISSION\" & modComParameter.gAppName_String
         If System.IO.Directory.Exists(SP) = False Then System.IO.Directory.CreateDirectory(SP)
         Return SP.Trim
     End Function
@@ -604,7 +604,7 @@ Public Class frm_SetupMesh
                                     ' while the modal dialog is open. gDEF_MESH_NAME1 is set to
                                     ' the clicked code before ShowDialog.
                                     Init_Mesh(1)
-                                    mocComParameter.gDEF_MESH_NAME1 = strTemp1.Trim
+                                    modComParameter.gDEF_MESH_NAME1 = strTemp1.Trim
                                     Dim frmMesh2 As Form = New frm_SetupMesh2
                                     frmMesh2.ShowInTaskbar = False
                                     Application.DoEvents()
@@ -634,7 +634,7 @@ Public Class frm_SetupMesh
                                     pMeshCodeOnOff(k) = 2
                                     pMeshFullCode(k) = strTemp1.Trim
                                     Init_Mesh(1)
-                                    mocComParameter.gDEF_MESH_NAME1 = strTemp1.Trim
+                                    modComParameter.gDEF_MESH_NAME1 = strTemp1.Trim
                                     Dim frmMesh3 As Form = New frm_SetupMesh3
                                     frmMesh3.ShowInTaskbar = False
                                     Application.DoEvents()
@@ -693,14 +693,14 @@ Public Class frm_SetupMesh
         ' folder, or the desktop when that file no longer exists, and it becomes the dialog's
         ' starting folder.
         If System.IO.File.Exists(pMesh_CSV_File) = True Then
-            pMesh_CSV_File = mocComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File) & "\"
+            pMesh_CSV_File = modComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File) & "\"
         Else
             pMesh_CSV_File = Environment.GetFolderPath(System.Environment.SpecialFolder.DesktopDirectory) & "\"
         End If
 
         Dim ofd As New OpenFileDialog() '初期状態
         ofd.FileName = "" 'デフォルトファイル名
-        ofd.InitialDirectory = mocComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)  'デフォルトフォルダ
+        ofd.InitialDirectory = modComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)  'デフォルトフォルダ
         ofd.Filter = "CSVファイル(*.CSV;*.csv)|*.CSV;*.csv|すべてのファイル(*.*)|*.*"       '拡張子(テキスト⇒*.txt,すべて⇒*.*)
         ofd.FilterIndex = 1
         ofd.Title = "1次メッシュ抽出(CSV)開くファイルを選択してください" '指定
@@ -760,14 +760,14 @@ Public Class frm_SetupMesh
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Same starting-folder logic as Button3_Click.
         If System.IO.File.Exists(pMesh_CSV_File) = True Then
-            pMesh_CSV_File = mocComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File) & "\"
+            pMesh_CSV_File = modComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File) & "\"
         Else
             pMesh_CSV_File = Environment.GetFolderPath(System.Environment.SpecialFolder.DesktopDirectory) & "\"
         End If
 
         Dim sfd As New SaveFileDialog
-        sfd.FileName = mocComParameter.ComParam.Get_File_Name(pMesh_CSV_File)
-        sfd.InitialDirectory = mocComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)
+        sfd.FileName = modComParameter.ComParam.Get_File_Name(pMesh_CSV_File)
+        sfd.InitialDirectory = modComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)
         sfd.Filter = "CSVファイル(*.CSV;*.csv)|*.CSV;*.csv|すべてのファイル(*.*)|*.*"
         sfd.FilterIndex = 1
         sfd.Title = "抽出1次メッシュ設定の保存先のファイルを選択してください"
@@ -785,7 +785,7 @@ Public Class frm_SetupMesh
             '----------------------------------------------------
             'フォルダ存在チェック⇒フォルダ作成
             '----------------------------------------------------
-            Dim strPath As String = mocComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)
+            Dim strPath As String = modComParameter.ComParam.Get_Directory_Name(pMesh_CSV_File)
             If Not System.IO.Directory.Exists(strPath) Then
                 System.IO.Directory.CreateDirectory(strPath)
                 Application.DoEvents()

@@ -4,7 +4,7 @@ Imports System.Drawing
 ''' Module members are shared process-wide and reachable without qualification, so any form's change
 ''' is seen by every later reader.
 ''' </summary>
-Public Module mocComParameter
+Public Module modComParameter
 
 
     'バージョン情報
