@@ -255,7 +255,7 @@ Partial Public Class frm_AreaSelect
     End Sub
 
 
-    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frmChk As Form = New frm_IdoKeido
         ' The current range is handed to frm_IdoKeido through globals, and the edited range comes
         ' back the same way.

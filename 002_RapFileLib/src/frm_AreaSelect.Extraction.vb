@@ -12,7 +12,7 @@ Partial Public Class frm_AreaSelect
     ''' to the INI file, finds the start and end files in pRAP_Files, converts each day, then writes
     ''' the time-series output.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGo.Click
+    Private Sub btnGo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGo.Click
         Dim st_Rtn As Integer = SirialNumber.Sirial_Numbers(gTyrSirialGrup, gTyrSirialNumber, "MISSION-SOFTWARE")
 
         st_Rtn = -1

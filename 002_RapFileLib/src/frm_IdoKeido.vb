@@ -643,7 +643,7 @@ Public Class frm_IdoKeido
         End Try
     End Sub
 
-    Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Try
             ' Fills the east box with the maximum longitude; on failure the box is unchanged.
             txtKeidoEd.Text = pKeidoEd.ToString.Trim

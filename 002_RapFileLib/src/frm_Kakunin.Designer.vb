@@ -87,7 +87,7 @@ Partial Class frm_Kakunin
         Me.lblDATADateEd = New System.Windows.Forms.Label
         Me.Label33 = New System.Windows.Forms.Label
         Me.lblIdoKeidoCnt = New System.Windows.Forms.Label
-        Me.lblWanig = New System.Windows.Forms.Label
+        Me.lblWarning = New System.Windows.Forms.Label
         Me.lblDirKill = New System.Windows.Forms.Label
         Me.lblTimeDirType = New System.Windows.Forms.Label
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -752,16 +752,16 @@ Partial Class frm_Kakunin
         Me.lblIdoKeidoCnt.TabIndex = 83
         Me.lblIdoKeidoCnt.Text = "256列作成されます。"
         '
-        'lblWanig
+        'lblWarning
         '
-        Me.lblWanig.AutoSize = True
-        Me.lblWanig.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lblWanig.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.lblWanig.Location = New System.Drawing.Point(12, 521)
-        Me.lblWanig.Name = "lblWanig"
-        Me.lblWanig.Size = New System.Drawing.Size(21, 12)
-        Me.lblWanig.TabIndex = 85
-        Me.lblWanig.Text = "    "
+        Me.lblWarning.AutoSize = True
+        Me.lblWarning.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.lblWarning.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.lblWarning.Location = New System.Drawing.Point(12, 521)
+        Me.lblWarning.Name = "lblWarning"
+        Me.lblWarning.Size = New System.Drawing.Size(21, 12)
+        Me.lblWarning.TabIndex = 85
+        Me.lblWarning.Text = "    "
         '
         'lblDirKill
         '
@@ -792,7 +792,7 @@ Partial Class frm_Kakunin
         Me.ClientSize = New System.Drawing.Size(428, 584)
         Me.Controls.Add(Me.lblTimeDirType)
         Me.Controls.Add(Me.lblDirKill)
-        Me.Controls.Add(Me.lblWanig)
+        Me.Controls.Add(Me.lblWarning)
         Me.Controls.Add(Me.lblIdoKeidoCnt)
         Me.Controls.Add(Me.lblDATADateSt)
         Me.Controls.Add(Me.lblDATADateEd)
@@ -933,7 +933,7 @@ Partial Class frm_Kakunin
     Friend WithEvents lblDATADateEd As System.Windows.Forms.Label
     Friend WithEvents Label33 As System.Windows.Forms.Label
     Friend WithEvents lblIdoKeidoCnt As System.Windows.Forms.Label
-    Friend WithEvents lblWanig As System.Windows.Forms.Label
+    Friend WithEvents lblWarning As System.Windows.Forms.Label
     Friend WithEvents lblDirKill As System.Windows.Forms.Label
     Friend WithEvents lblTimeDirType As System.Windows.Forms.Label
 End Class

@@ -242,14 +242,14 @@ Public Class frm_Kakunin
         txtKeidoCnt.Text = gtxtKeidoCnt.Trim
 
         ' 出力ファイル数の確認
-        lblWanig.Text = ""
+        lblWarning.Text = ""
         If glblOutTypeIdx = 1 Then
             ' Multiply as Long so that large grid counts cannot overflow Integer.
-            lblWanig.Text = (CLng(gtxtIdoCnt) * CLng(gtxtKeidoCnt)).ToString.Trim + " ファイル作成されます。"
+            lblWarning.Text = (CLng(gtxtIdoCnt) * CLng(gtxtKeidoCnt)).ToString.Trim + " ファイル作成されます。"
         ElseIf glblOutTypeIdx = 2 Then
             ' These are the rounded-up block counts from type 2 above. They stay 0 if that
             ' calculation threw.
-            lblWanig.Text = (CLng(iIdoCnt) * CLng(iKeidoCnt)).ToString.Trim + " ファイル作成されます。"
+            lblWarning.Text = (CLng(iIdoCnt) * CLng(iKeidoCnt)).ToString.Trim + " ファイル作成されます。"
         End If
 
         ' Any failed check disables OK. The user can then only cancel.

@@ -20,7 +20,7 @@ Partial Class frm_RapInfo
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_RapInfo))
-        Me.btnmgma1 = New System.Windows.Forms.Button
+        Me.btnRead = New System.Windows.Forms.Button
         Me.txtInfile = New System.Windows.Forms.TextBox
         Me.Label4 = New System.Windows.Forms.Label
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
@@ -61,14 +61,14 @@ Partial Class frm_RapInfo
         Me.GroupBox3.SuspendLayout()
         Me.SuspendLayout()
         '
-        'btnmgma1
+        'btnRead
         '
-        Me.btnmgma1.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.btnmgma1.Location = New System.Drawing.Point(303, 63)
-        Me.btnmgma1.Name = "btnmgma1"
-        Me.btnmgma1.Size = New System.Drawing.Size(105, 37)
-        Me.btnmgma1.TabIndex = 0
-        Me.btnmgma1.Text = "読み込み"
+        Me.btnRead.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnRead.Location = New System.Drawing.Point(303, 63)
+        Me.btnRead.Name = "btnRead"
+        Me.btnRead.Size = New System.Drawing.Size(105, 37)
+        Me.btnRead.TabIndex = 0
+        Me.btnRead.Text = "読み込み"
         '
         'txtInfile
         '
@@ -94,7 +94,7 @@ Partial Class frm_RapInfo
         Me.GroupBox1.Controls.Add(Me.Button1)
         Me.GroupBox1.Controls.Add(Me.txtInfile)
         Me.GroupBox1.Controls.Add(Me.Label4)
-        Me.GroupBox1.Controls.Add(Me.btnmgma1)
+        Me.GroupBox1.Controls.Add(Me.btnRead)
         Me.GroupBox1.Location = New System.Drawing.Point(6, 10)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(417, 106)
@@ -459,7 +459,7 @@ Partial Class frm_RapInfo
 
     End Sub
 
-    Friend WithEvents btnmgma1 As System.Windows.Forms.Button
+    Friend WithEvents btnRead As System.Windows.Forms.Button
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents Button1 As System.Windows.Forms.Button

@@ -56,10 +56,10 @@ Public Class frm_RapInfo
     '/ End of Sub "WndProc"
 #End Region
 
-#Region "フォームのロード状態を管理する処理 --------------------------------- Form1_Load"
+#Region "フォームのロード状態を管理する処理 --------------------------------- frm_RapInfo_Load"
     '/ ----------------------------------------------------------------------------
     '/ <summary>
-    '/   フォームのロード状態を管理する処理Form1_Load
+    '/   フォームのロード状態を管理する処理frm_RapInfo_Load
     '/     フォームが読み込まれた時に実行される処理
     '/     フォームが読み込まれた時、フォーム上に存在するコントロールを処理する処理
     '/
@@ -67,7 +67,7 @@ Public Class frm_RapInfo
     '/ <-- e                 : イベントデータを含んでいるオブジェクト
     '/ </summary>
     '/ ----------------------------------------------------------------------------
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_RapInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '/--------------------------------------------------------
         '/   初期設定
         '/--------------------------------------------------------
@@ -91,18 +91,18 @@ Public Class frm_RapInfo
         Me.Button1.Focus()
 
     End Sub
-    '/ End of Sub "Form1_Load"
+    '/ End of Sub "frm_RapInfo_Load"
 #End Region
 
-#Region "「読み込み」押下処理 ----------------------------------------------- Button1_Click"
+#Region "「読み込み」押下処理 ----------------------------------------------- btnRead_Click"
     '/ ----------------------------------------------------------------------------
     '/ <summary>
-    '/   「読み込み」押下処理 Button1_Click
+    '/   「読み込み」押下処理 btnRead_Click
     '/ <-- sender            : 操作対象オブジェクト
     '/ <-- e                 : イベントデータを含んでいるオブジェクト
     '/ </summary>
     '/ ----------------------------------------------------------------------------
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnmgma1.Click
+    Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
 
         '/--------------------------------------------------------
         '/   前提条件が満たなければ処理中止
@@ -129,7 +129,7 @@ Public Class frm_RapInfo
             Button1.Enabled = False
             ' The buttons are disabled because the DoEvents calls below can dispatch clicks, which
             ' would start a second read or close the form mid-read.
-            btnmgma1.Enabled = False
+            btnRead.Enabled = False
             Button2.Enabled = False
 
             Me.lblMsg01.Text = "読み込み中．．．"
@@ -164,7 +164,7 @@ Public Class frm_RapInfo
                 Button1.Enabled = True
                 ' This exit skips the restore after End Try, so the cursor and buttons are reset
                 ' here.
-                btnmgma1.Enabled = True
+                btnRead.Enabled = True
                 Button2.Enabled = True
                 MessageBox.Show("正しく読み込むことが出来ませんでした。", "読み込み処理", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 '/--- イベント終了
@@ -208,7 +208,7 @@ Public Class frm_RapInfo
         '/   操作可
         '/--------------------------------------------------------
         Button1.Enabled = True
-        btnmgma1.Enabled = True
+        btnRead.Enabled = True
         Button2.Enabled = True
 
         '/--------------------------------------------------------
@@ -217,11 +217,11 @@ Public Class frm_RapInfo
         Button1.Focus()
 
     End Sub
-    '/ End of Sub "Button1_Click"
+    '/ End of Sub "btnRead_Click"
 
 #End Region
 
-#Region "ファイル指定 押下処理 ---------------------------------------------------------- Button1_Click_1"
+#Region "ファイル指定 押下処理 ---------------------------------------------------------- Button1_Click"
     '/ ----------------------------------------------------------------------------------------------------------
     '/ <summary>
     '/   ファイル指定 押下処理
@@ -229,7 +229,7 @@ Public Class frm_RapInfo
     '/ <-- e                         : イベントデータを含んでいるオブジェクト
     '/ </summary>
     '/ ----------------------------------------------------------------------------------------------------------
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         '/-------------------------------------------------------
         '/   インスタンス
@@ -323,7 +323,7 @@ Public Class frm_RapInfo
             MessageBox.Show("正しく読み込むことが出来ませんでした。", "読み込み処理", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    '/ End of Sub "Button1_Click_1"
+    '/ End of Sub "Button1_Click"
 
 #End Region
 
@@ -409,7 +409,7 @@ Public Class frm_RapInfo
         '/--- 経度
         pKeidoCnt = clsRapFile.gKeido_Cnt
         ' Index 0 is the first grid point; this part is outside the Try above, so empty arrays
-        ' throw back to the Catch in Button1_Click.
+        ' throw back to the Catch in btnRead_Click.
         pKeido = clsRapFile.gKeido_XYData(0)
         txtInfo31.Text = pKeido.ToString
 

@@ -1,4 +1,4 @@
-' The calls frm_AreaSelect's 実行 (Button3_Click) makes on each decoded slice of J2003101.RAP.
+' The calls frm_AreaSelect's 実行 (btnGo_Click) makes on each decoded slice of J2003101.RAP.
 ' Slice 5 (06:00) rows, north to south: 3,6,0,3,6 / 6,0,3,6,0 / 0,3,6,0,3 / 3,6,0,3,-1.
 Public Class ExtractionTests
     Private ReadOnly OutDir As String = New_OutDir()
