@@ -34,7 +34,7 @@ Public Class clsCreateIniFile
     Private Const DESEC_KEY_CHECK2 As String = "Check2"
     Private Const DESEC_KEY_DATEST As String = "DateStart"
     Private Const DESEC_KEY_DATEED As String = "DateEnd"
-    Private Const DESEC_KEY_ALLEREA As String = "AllArea"
+    Private Const DESEC_KEY_ALLAREA As String = "AllArea"
     Private Const DESEC_KEY_IDOST As String = "IdoStart"
     Private Const DESEC_KEY_IDOED As String = "IdoEnd"
     Private Const DESEC_KEY_KEIDOST As String = "KeidoStart"
@@ -164,7 +164,7 @@ Err_READ_INI:
         aDateEnd = Trim(cTmp)
 
         cTmp = Space(256)
-        cPtn = GetPrivateProfileString(DESEC_DAT, DESEC_KEY_ALLEREA, "", cTmp, 256, CurrentDirectory & "\" & INIFILE_NAME)
+        cPtn = GetPrivateProfileString(DESEC_DAT, DESEC_KEY_ALLAREA, "", cTmp, 256, CurrentDirectory & "\" & INIFILE_NAME)
         cTmp = cTmp.Replace(vbNullChar, "")
         aAllArea = Trim(cTmp)
 
@@ -275,7 +275,7 @@ Err_WRITE_INI:
 
         BunPtn = WritePrivateProfileString(DESEC_DAT, DESEC_KEY_DATEED, Trim(aDateEnd), CurrentDirectory & "\" & INIFILE_NAME)
 
-        BunPtn = WritePrivateProfileString(DESEC_DAT, DESEC_KEY_ALLEREA, Trim(aAllArea), CurrentDirectory & "\" & INIFILE_NAME)
+        BunPtn = WritePrivateProfileString(DESEC_DAT, DESEC_KEY_ALLAREA, Trim(aAllArea), CurrentDirectory & "\" & INIFILE_NAME)
 
         BunPtn = WritePrivateProfileString(DESEC_DAT, DESEC_KEY_IDOST, Trim(aIdoStart), CurrentDirectory & "\" & INIFILE_NAME)
 

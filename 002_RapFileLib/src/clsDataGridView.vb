@@ -52,11 +52,11 @@ Public Class clsDataGridView
 
     Public Sub Add_DataGridView1(ByVal DataGridView1 As DataGridView, ByVal aForColor As Color, ByVal aData1 As String, ByVal aData2 As String, ByVal aData3 As String, ByVal aData4 As String, ByVal aData5 As String)
 
-        Dim cRaowCnt As Integer
+        Dim cRowCnt As Integer
 
         ' Read before Rows.Add, this is the index the new row gets, because the placeholder row is
         ' off. With 3 rows present, the new row is index 3 and column 0 shows "4".
-        cRaowCnt = DataGridView1.Rows.Count()
+        cRowCnt = DataGridView1.Rows.Count()
 
         Try
 
@@ -64,23 +64,23 @@ Public Class clsDataGridView
             ' argument, leaves a partly filled row that the empty Catch hides.
             DataGridView1.Rows.Add()
 
-            DataGridView1.Item(0, cRaowCnt).Value = CStr(cRaowCnt + 1).Trim()
-            DataGridView1.Item(1, cRaowCnt).Value = aData1.Trim()
-            DataGridView1.Item(2, cRaowCnt).Value = aData2.Trim()
-            DataGridView1.Item(3, cRaowCnt).Value = aData3.Trim()
-            DataGridView1.Item(4, cRaowCnt).Value = aData4.Trim()
-            DataGridView1.Item(5, cRaowCnt).Value = aData5.Trim()
+            DataGridView1.Item(0, cRowCnt).Value = CStr(cRowCnt + 1).Trim()
+            DataGridView1.Item(1, cRowCnt).Value = aData1.Trim()
+            DataGridView1.Item(2, cRowCnt).Value = aData2.Trim()
+            DataGridView1.Item(3, cRowCnt).Value = aData3.Trim()
+            DataGridView1.Item(4, cRowCnt).Value = aData4.Trim()
+            DataGridView1.Item(5, cRowCnt).Value = aData5.Trim()
 
-            DataGridView1.Item(0, cRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(1, cRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(2, cRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(3, cRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(4, cRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(5, cRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(0, cRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(1, cRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(2, cRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(3, cRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(4, cRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(5, cRowCnt).Style.SelectionForeColor = aForColor
 
             ' With full-row select, making this cell current selects the new row, so its selection
             ' colour shows.
-            DataGridView1.CurrentCell = DataGridView1.Item(1, cRaowCnt)
+            DataGridView1.CurrentCell = DataGridView1.Item(1, cRowCnt)
 
             DataGridView1.Refresh()
 
@@ -89,28 +89,28 @@ Public Class clsDataGridView
 
     End Sub
     ''' <summary>
-    ''' aRaowCnt is a zero-based row index, and column 0 is rewritten as aRaowCnt + 1. An
+    ''' aRowCnt is a zero-based row index, and column 0 is rewritten as aRowCnt + 1. An
     ''' out-of-range index throws before any cell changes, and the exception is swallowed.
     ''' </summary>
-    Public Sub Chg_DataGridView1(ByVal DataGridView1 As DataGridView, ByVal aRaowCnt As Integer, ByVal aForColor As Color, ByVal aData1 As String, ByVal aData2 As String, ByVal aData3 As String, ByVal aData4 As String, ByVal aData5 As String)
+    Public Sub Chg_DataGridView1(ByVal DataGridView1 As DataGridView, ByVal aRowCnt As Integer, ByVal aForColor As Color, ByVal aData1 As String, ByVal aData2 As String, ByVal aData3 As String, ByVal aData4 As String, ByVal aData5 As String)
 
         Try
 
-            DataGridView1.Item(0, aRaowCnt).Value = CStr(aRaowCnt + 1).Trim()
-            DataGridView1.Item(1, aRaowCnt).Value = aData1.Trim()
-            DataGridView1.Item(2, aRaowCnt).Value = aData2.Trim()
-            DataGridView1.Item(3, aRaowCnt).Value = aData3.Trim()
-            DataGridView1.Item(4, aRaowCnt).Value = aData4.Trim()
-            DataGridView1.Item(5, aRaowCnt).Value = aData5.Trim()
+            DataGridView1.Item(0, aRowCnt).Value = CStr(aRowCnt + 1).Trim()
+            DataGridView1.Item(1, aRowCnt).Value = aData1.Trim()
+            DataGridView1.Item(2, aRowCnt).Value = aData2.Trim()
+            DataGridView1.Item(3, aRowCnt).Value = aData3.Trim()
+            DataGridView1.Item(4, aRowCnt).Value = aData4.Trim()
+            DataGridView1.Item(5, aRowCnt).Value = aData5.Trim()
 
-            DataGridView1.Item(0, aRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(1, aRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(2, aRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(3, aRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(4, aRaowCnt).Style.SelectionForeColor = aForColor
-            DataGridView1.Item(5, aRaowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(0, aRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(1, aRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(2, aRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(3, aRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(4, aRowCnt).Style.SelectionForeColor = aForColor
+            DataGridView1.Item(5, aRowCnt).Style.SelectionForeColor = aForColor
 
-            DataGridView1.CurrentCell = DataGridView1.Item(1, aRaowCnt)
+            DataGridView1.CurrentCell = DataGridView1.Item(1, aRowCnt)
 
             DataGridView1.Refresh()
 

@@ -30,9 +30,9 @@ Partial Public Class frm_AreaSelect
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim INI_AutoFlag$ = ""
-        Dim INI_Quality$ = ""
-        Dim INI_ResultFormat$ = ""
+        Dim INI_AllArea$ = ""
+        Dim INI_DateSt$ = ""
+        Dim INI_DateEd$ = ""
         Dim INI_OutType$ = CStr(cmbOutType.SelectedIndex)
         Dim INI_TimeSeries As String = "0"
 
@@ -49,13 +49,13 @@ Partial Public Class frm_AreaSelect
         If chkDelFlag.Checked = True Then INI_DelFlag$ = "1"
         ' The start date is stored as year/month/day joined with slashes, for example 2010/1/1.
         ' The end date below uses the same form.
-        INI_Quality$ = cmbSt1.Text.Trim() & "/" & cmbSt2.Text.Trim() & "/" & cmbSt3.Text.Trim()
-        INI_ResultFormat$ = cmbEd1.Text.Trim() & "/" & cmbEd2.Text.Trim() & "/" & cmbEd3.Text.Trim()
-        INI_AutoFlag$ = "0"
+        INI_DateSt$ = cmbSt1.Text.Trim() & "/" & cmbSt2.Text.Trim() & "/" & cmbSt3.Text.Trim()
+        INI_DateEd$ = cmbEd1.Text.Trim() & "/" & cmbEd2.Text.Trim() & "/" & cmbEd3.Text.Trim()
+        INI_AllArea$ = "0"
         ' "1" records that the whole area was chosen. The range fields then hold "*".
-        If chkAllArea.Checked = True Then INI_AutoFlag$ = "1"
+        If chkAllArea.Checked = True Then INI_AllArea$ = "1"
 
-        IniFile.WriteIniData_Key(txtDIdo.Text, txtDKeido.Text, INI_Japan2World, INI_DelFlag, INI_Quality, INI_ResultFormat, INI_AutoFlag, txtIdoSt.Text, txtIdoEd.Text, txtKeidoSt.Text, txtKeidoEd.Text)
+        IniFile.WriteIniData_Key(txtDIdo.Text, txtDKeido.Text, INI_Japan2World, INI_DelFlag, INI_DateSt, INI_DateEd, INI_AllArea, txtIdoSt.Text, txtIdoEd.Text, txtKeidoSt.Text, txtKeidoEd.Text)
 
         Me.Close()
     End Sub
@@ -307,7 +307,7 @@ Partial Public Class frm_AreaSelect
     End Sub
 
     Private Sub cmbSt2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSt2.SelectedIndexChanged
-        Dim aryimask As Integer
+        Dim iDays As Integer
         Try
             toolLblMsg1.Text = ""
             If clsCommon.IsDate(CInt(cmbSt1.Text), CInt(cmbSt2.Text), CInt(cmbSt3.Text)) = False Then
@@ -317,10 +317,10 @@ Partial Public Class frm_AreaSelect
             End If
             ' The end date becomes the last day of the chosen month. For example, year 2012 and
             ' month 2 give 29.
-            aryimask = System.DateTime.DaysInMonth(CInt(cmbSt1.Text.Trim), CInt(cmbSt2.Text.Trim))
+            iDays = System.DateTime.DaysInMonth(CInt(cmbSt1.Text.Trim), CInt(cmbSt2.Text.Trim))
             cmbEd1.Text = cmbSt1.Text.Trim
             cmbEd2.Text = cmbSt2.Text.Trim
-            cmbEd3.Text = aryimask.ToString.Trim
+            cmbEd3.Text = iDays.ToString.Trim
         Catch ex As Exception
             toolLblMsg1.Text = "開始日付が正しくありません。"
             cmbSt3.Focus()

@@ -27,7 +27,7 @@ Partial Public Class frm_AreaSelect
         Application.DoEvents()
 
 
-        Dim fKakunin_frmx As Form
+        Dim frmKakunin As Form
         pSubFileName = txtSubFile.Text.Trim
         If pRAP_FilesCnt < 1 Then
             MessageBox.Show("変換ファイルが見つかりません。", "抽出変換処理", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -67,41 +67,39 @@ Partial Public Class frm_AreaSelect
 
         Dim i As Integer
         Dim pFileCurent As Integer
-        Dim mojix As Integer
-        Dim pCouns As Integer = 0
+        Dim pDayCount As Integer
+        Dim pCoordCount As Integer = 0
 
-        Dim Out_Puts_Files As String            '①出力ファイル
-
-        Dim pFileNamex As String
-        Dim Year_Strx As String
-        Dim Month_Strx As String
-        Dim Date_Strx As String
+        Dim pFileName As String
+        Dim Year_Str As String
+        Dim Month_Str As String
+        Dim Date_Str As String
         Dim Pvarp1, Pvarp2, Pvarp3, Pvarp4, Pvarp5, Pvarp6, Pvarp7 As String
 
-        ' A coordinate that fails to parse becomes -9999 and is filled from the grid later. pCouns
+        ' A coordinate that fails to parse becomes -9999 and is filled from the grid later. pCoordCount
         ' counts the parsed ones (0 to 4). With 0 and output type 0, extraction is skipped for
         ' every slice.
         Try
             pIdoSt = CType(txtIdoSt.Text, Double)
-            pCouns += 1
+            pCoordCount += 1
         Catch ex As Exception
             pIdoSt = -9999
         End Try
         Try
             pIdoEd = CType(txtIdoEd.Text, Double)
-            pCouns += 1
+            pCoordCount += 1
         Catch ex As Exception
             pIdoEd = -9999
         End Try
         Try
             pKeidoSt = CType(txtKeidoSt.Text, Double)
-            pCouns += 1
+            pCoordCount += 1
         Catch ex As Exception
             pKeidoSt = -9999
         End Try
         Try
             pKeidoEd = CType(txtKeidoEd.Text, Double)
-            pCouns += 1
+            pCoordCount += 1
         Catch ex As Exception
             pKeidoEd = -9999
         End Try
@@ -125,7 +123,7 @@ Partial Public Class frm_AreaSelect
         End If
 
         Application.DoEvents()
-        fKakunin_frmx = New frm_Kakunin
+        frmKakunin = New frm_Kakunin
         glblSubFile = txtSubFile.Text.Trim
         glblDir = txtDir.Text.Trim
         glblDir2 = txtDir2.Text.Trim
@@ -243,7 +241,7 @@ Partial Public Class frm_AreaSelect
         Application.DoEvents()
         gLocationXY = Me.Location
 
-        fKakunin_frmx.ShowDialog()
+        frmKakunin.ShowDialog()
 
         ' Cancelling restores the controls and the output-type layout and returns. The INI file is
         ' written only after confirmation.
@@ -259,7 +257,7 @@ Partial Public Class frm_AreaSelect
             Application.DoEvents()
 
 
-            fKakunin_frmx.Dispose()
+            frmKakunin.Dispose()
             chkStop.Checked = False
             chkStop.Visible = False
 
@@ -308,7 +306,7 @@ Partial Public Class frm_AreaSelect
             End If
             Return
         Else
-            fKakunin_frmx.Dispose()
+            frmKakunin.Dispose()
         End If
         Pvarp1 = ""
         Pvarp2 = ""
@@ -353,9 +351,9 @@ Partial Public Class frm_AreaSelect
         Application.DoEvents()
         Dim pRap_Wk_file As String
         Dim pLineMaxData As Integer = 0
-        Dim gRapOutput_Type As Integer
+        Dim pOutput_Type As Integer
 
-        gRapOutput_Type = clsRapFile.gOutPut_Type
+        pOutput_Type = clsRapFile.gOutPut_Type
         pRap_Wk_file = ComParam.Get_UserPath() & "\RAP_Temp.CSV"
 
 
@@ -390,33 +388,33 @@ Partial Public Class frm_AreaSelect
             ' all-lower or all-upper case.
             If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
 
-                Year_Strx = pVal_Names.Substring(1, 4)
-                Month_Strx = pVal_Names.Substring(5, 1)
-                If Month_Strx.Trim = "A" Then
-                    Month_Strx = "10"
+                Year_Str = pVal_Names.Substring(1, 4)
+                Month_Str = pVal_Names.Substring(5, 1)
+                If Month_Str.Trim = "A" Then
+                    Month_Str = "10"
                 End If
-                If Month_Strx.Trim = "B" Then
-                    Month_Strx = "11"
+                If Month_Str.Trim = "B" Then
+                    Month_Str = "11"
                 End If
-                If Month_Strx.Trim = "C" Then
-                    Month_Strx = "12"
+                If Month_Str.Trim = "C" Then
+                    Month_Str = "12"
                 End If
-                Date_Strx = pVal_Names.Substring(6, 2)
+                Date_Str = pVal_Names.Substring(6, 2)
 
             ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
 
-                Year_Strx = pVal_Names.Substring(0, 4)
-                Month_Strx = pVal_Names.Substring(4, 2)
-                Date_Strx = pVal_Names.Substring(6, 2)                       '=====================================
+                Year_Str = pVal_Names.Substring(0, 4)
+                Month_Str = pVal_Names.Substring(4, 2)
+                Date_Str = pVal_Names.Substring(6, 2)                       '=====================================
             Else
-                Year_Strx = ""
-                Month_Strx = ""
-                Date_Strx = ""
+                Year_Str = ""
+                Month_Str = ""
+                Date_Str = ""
                 ' A file with any other extension ends the scan at that point.
                 Exit For
             End If
             ' The text is converted to DateTime implicitly before the comparison.
-            pVal_Date = (Year_Strx.Trim & "/" & Month_Strx.Trim & "/" & Date_Strx.Trim & " 00:00:00")
+            pVal_Date = (Year_Str.Trim & "/" & Month_Str.Trim & "/" & Date_Str.Trim & " 00:00:00")
             If pDate_Start = pVal_Date Then
                 pPos_Start = i
                 pEnabled_Start = True
@@ -449,32 +447,32 @@ Partial Public Class frm_AreaSelect
 
             If pRAP_Files(i).IndexOf(".rap") > 0 Or pRAP_Files(i).IndexOf(".RAP") > 0 Then
 
-                Year_Strx = pVal_Names.Substring(1, 4)
-                Month_Strx = pVal_Names.Substring(5, 1)
-                If Month_Strx.Trim = "A" Then
-                    Month_Strx = "10"
+                Year_Str = pVal_Names.Substring(1, 4)
+                Month_Str = pVal_Names.Substring(5, 1)
+                If Month_Str.Trim = "A" Then
+                    Month_Str = "10"
                 End If
-                If Month_Strx.Trim = "B" Then
-                    Month_Strx = "11"
+                If Month_Str.Trim = "B" Then
+                    Month_Str = "11"
                 End If
-                If Month_Strx.Trim = "C" Then
-                    Month_Strx = "12"
+                If Month_Str.Trim = "C" Then
+                    Month_Str = "12"
                 End If
-                Date_Strx = pVal_Names.Substring(6, 2)
+                Date_Str = pVal_Names.Substring(6, 2)
 
 
             ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
 
-                Year_Strx = pVal_Names.Substring(0, 4)
-                Month_Strx = pVal_Names.Substring(4, 2)
-                Date_Strx = pVal_Names.Substring(6, 2)                       '=====================================
+                Year_Str = pVal_Names.Substring(0, 4)
+                Month_Str = pVal_Names.Substring(4, 2)
+                Date_Str = pVal_Names.Substring(6, 2)                       '=====================================
             Else
-                Year_Strx = ""
-                Month_Strx = ""
-                Date_Strx = ""
+                Year_Str = ""
+                Month_Str = ""
+                Date_Str = ""
                 Exit For
             End If
-            pVal_Date = (Year_Strx.Trim & "/" & Month_Strx.Trim & "/" & Date_Strx.Trim & " 00:00:00")
+            pVal_Date = (Year_Str.Trim & "/" & Month_Str.Trim & "/" & Date_Str.Trim & " 00:00:00")
             If pDate_End = pVal_Date Then
                 pPos_End = i
                 pEnabled_End = True
@@ -505,7 +503,7 @@ Partial Public Class frm_AreaSelect
         '=========================================================================================
 
 
-        If gRapOutput_Type = 3 Then
+        If pOutput_Type = 3 Then
             ' The mesh table is built only for output type 3, before any file is converted.
             Call clsRapFile.Make_IdoKeido_Mesh()
         End If
@@ -521,7 +519,7 @@ Partial Public Class frm_AreaSelect
         lblMsg03.Text = ""
         gEXEC_Stop_Flag = False
         Dim p_IntruptFlag As Integer = 0
-        mojix = 0
+        pDayCount = 0
         Dim pEnd As Integer = pPos_End - pPos_Start + 1
 
         ' Stop is checked before each day and after each time slice. Answering Yes sets
@@ -554,17 +552,17 @@ Partial Public Class frm_AreaSelect
                 For pFileCurent = 0 To pLineMaxData - 1
                     pTime_Start2 = Date.Now
 
-                    pFileNamex = clsRapFile.Get_File_Name_Without(pRAP_Files(i)) & ".CSV"
+                    pFileName = clsRapFile.Get_File_Name_Without(pRAP_Files(i)) & ".CSV"
                     clsRapFile.gOKINAWA_FLAG = 0
-                    If pFileNamex.Substring(0, 1) = "O" Then
+                    If pFileName.Substring(0, 1) = "O" Then
                         clsRapFile.gOKINAWA_FLAG = 1
                     End If
-                    toolLblMsg1.Text = pFileNamex & " (" & pFileCurent.ToString & ") 抽出中．．．．"
+                    toolLblMsg1.Text = pFileName & " (" & pFileCurent.ToString & ") 抽出中．．．．"
                     Application.DoEvents()
 
                     ' The work CSV sits in the output directory under the source name with .CSV
                     ' appended. The directory is created on first use.
-                    pRap_Wk_file = pSavePath & "\" & pFileNamex
+                    pRap_Wk_file = pSavePath & "\" & pFileName
                     If System.IO.Directory.Exists(pSavePath) = False Then
                         System.IO.Directory.CreateDirectory(pSavePath)
                     End If
@@ -581,17 +579,15 @@ Partial Public Class frm_AreaSelect
                             ' next day's check asks whether to stop.
                             Exit For
                         End If
-                        lblMsg01.Text = "[" & clsRapFile.gRAP_DateTime & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
+                        lblMsg01.Text = "[" & clsRapFile.gRAP_DateTime & "] ( " & (pDayCount + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
                         Application.DoEvents()
-                        Out_Puts_Files = pRap_Wk_file.Trim
                     ElseIf pRAP_Files(i).IndexOf(".csv") > 0 Or pRAP_Files(i).IndexOf(".CSV") > 0 Then
 
-                        lblMsg01.Text = "[" & clsRapFile.Get_File_Name(pRap_Wk_file) & "] ( " & (mojix + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
+                        lblMsg01.Text = "[" & clsRapFile.Get_File_Name(pRap_Wk_file) & "] ( " & (pDayCount + 1).ToString & " / " & (pPos_End - pPos_Start + 1).ToString & " )"
 
 
-                        toolLblMsg1.Text = pFileNamex & " 雨量データ 読み込み中．．．．"
+                        toolLblMsg1.Text = pFileName & " 雨量データ 読み込み中．．．．"
                         Application.DoEvents()
-                        Out_Puts_Files = ""
                         pRap_Wk_file = pRAP_Files(i).Trim
                         Application.DoEvents()
                         pRtn = clsRapFile.FileRead_RAP_Data(pRap_Wk_file, 0)
@@ -612,11 +608,11 @@ Partial Public Class frm_AreaSelect
 
                         ' For CSV input, the path is reset to the output copy, so the move or
                         ' delete below never touches the source file.
-                        pRap_Wk_file = pSavePath & "\" & pFileNamex
+                        pRap_Wk_file = pSavePath & "\" & pFileName
                     End If
                     ' Skipping to saki1 bypasses extraction and the move or delete, so the work
                     ' file stays in place.
-                    If pCouns = 0 And clsRapFile.gOutPut_Type = 0 Then
+                    If pCoordCount = 0 And clsRapFile.gOutPut_Type = 0 Then
                         GoTo saki1
 
                     End If
@@ -653,33 +649,33 @@ Partial Public Class frm_AreaSelect
                     End If
 
 
-                    toolLblMsg1.Text = pFileNamex & " 抽出変換中．．．．"
+                    toolLblMsg1.Text = pFileName & " 抽出変換中．．．．"
                     Application.DoEvents()
                     ' Output type 1 is split three ways by pSaveDir. Types 0, 2 and 3 pass
                     ' pSaveDir through unchanged.
-                    If gRapOutput_Type = 0 Then
+                    If pOutput_Type = 0 Then
 
-                        Call clsRapFile.Get_Aria_RainData0(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData0(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
-                    ElseIf (gRapOutput_Type = 1 And pSaveDir = "0") Then
+                    ElseIf (pOutput_Type = 1 And pSaveDir = "0") Then
 
-                        Call clsRapFile.Get_Aria_RainData1A(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1A(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
-                    ElseIf (gRapOutput_Type = 1 And pSaveDir = "1") Then
+                    ElseIf (pOutput_Type = 1 And pSaveDir = "1") Then
 
-                        Call clsRapFile.Get_Aria_RainData1B(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1B(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
-                    ElseIf (gRapOutput_Type = 1 And pSaveDir = "2") Then
+                    ElseIf (pOutput_Type = 1 And pSaveDir = "2") Then
 
-                        Call clsRapFile.Get_Aria_RainData1C(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData1C(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
-                    ElseIf gRapOutput_Type = 2 Then
+                    ElseIf pOutput_Type = 2 Then
 
-                        Call clsRapFile.Get_Aria_RainData2(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData2(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
-                    ElseIf gRapOutput_Type = 3 Then
+                    ElseIf pOutput_Type = 3 Then
 
-                        Call clsRapFile.Get_Aria_RainData3(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir)
+                        Call clsRapFile.Get_Aria_RainData3(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir)
 
                     End If
 
@@ -726,17 +722,17 @@ saki1:
             ' pTime_Dt covers one day's file, including all of its slices.
             pTime_Dt = Date.Now - pTime_Start
 
-            mojix += 1
+            pDayCount += 1
             lblMsg03.Text = String.Format("1日分の処理時間は{0}秒です。", CInt(pTime_Dt.TotalSeconds))
             Application.DoEvents()
         Next
         '時系列の最終出力
         ' A stopped run writes no time series and ends with the stop message.
         If p_IntruptFlag = 1 Then GoTo saki2
-        mojix = 0
+        pDayCount = 0
         Dim pEnd_Time As Integer = pPos_End - pPos_Start + 1
         ' The same condition as the per-slice skip: no parsed coordinate with output type 0.
-        If pCouns = 0 And clsRapFile.gOutPut_Type = 0 Then
+        If pCoordCount = 0 And clsRapFile.gOutPut_Type = 0 Then
             GoTo saki2
 
         End If
@@ -774,11 +770,11 @@ saki1:
         Application.DoEvents()
         ' Only output type 1 with pSaveDir2 "0" writes a time-series file. Other combinations
         ' write nothing here.
-        If gRapOutput_Type = 0 Then
+        If pOutput_Type = 0 Then
 
-        ElseIf (gRapOutput_Type = 1 And pSaveDir2 = "0") Then
+        ElseIf (pOutput_Type = 1 And pSaveDir2 = "0") Then
 
-            Call clsRapFile.Get_Aria_RainData1A_TIME(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, gRapOutput_Type, pSaveDir2)
+            Call clsRapFile.Get_Aria_RainData1A_TIME(pRap_Wk_file, pIdoSt, pKeidoSt, pIdoEd, pKeidoEd, pOutput_Type, pSaveDir2)
 
         End If
 

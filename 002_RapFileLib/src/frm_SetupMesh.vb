@@ -801,8 +801,8 @@ Public Class frm_SetupMesh
             For i As Integer = 0 To ListBox1.Items.Count - 1
                 ' Items(i).Trim is late-bound on Object, as is the comparison in Init_Mesh, so
                 ' this file needs Option Strict Off.
-                Dim cvsData As String = ListBox1.Items(i).Trim
-                sw.WriteLine(cvsData)
+                Dim csvData As String = ListBox1.Items(i).Trim
+                sw.WriteLine(csvData)
             Next
             sw.Close()
             sw = Nothing

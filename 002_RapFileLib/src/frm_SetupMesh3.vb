@@ -678,19 +678,19 @@ Public Class frm_SetupMesh3
             Exit Sub
         End Try
         ''================================================================
-        Dim wFileGribNo As Integer
+        Dim wMesh3Cnt As Integer
         ' Fixed-capacity buffer. More entries than it holds throws, and the Catch shows the
         ' failure message.
         Dim pMesh3_xArray(8601600) As String
-        wFileGribNo = 0
+        wMesh3Cnt = 0
         Try
             '3次メッシュ文字列をArrayに格納して後でListBoxで更新する。
             For i = 0 To gLoad_MeshData3.Length - 1
                 strMesh = gLoad_MeshData3(i).Trim()
 
                 If strMesh.Trim <> "" Then
-                    pMesh3_xArray(wFileGribNo) = strMesh.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
 
                 End If
 
@@ -716,16 +716,16 @@ Public Class frm_SetupMesh3
                 End If
 
                 If wResult = 0 Then
-                    pMesh3_xArray(wFileGribNo) = strMesh1.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh1.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
 
                 End If
 
             Next
 
             '
-            ReDim gLoad_MeshData3(wFileGribNo - 1)
-            For i = 0 To wFileGribNo - 1
+            ReDim gLoad_MeshData3(wMesh3Cnt - 1)
+            For i = 0 To wMesh3Cnt - 1
                 gLoad_MeshData3(i) = pMesh3_xArray(i)
             Next
 
@@ -909,11 +909,11 @@ Public Class frm_SetupMesh3
         pMesh_Now_Code = lblMeshNo2.Text.Trim()
         '================================================================
         Dim i As Integer, j As Integer
-        Dim wFileGribNo As Integer
+        Dim wMesh3Cnt As Integer
         Dim strMesh1 As String, strMesh3 As String
         '================================================================
         Try
-            wFileGribNo = 0
+            wMesh3Cnt = 0
             Dim pMesh33_xArray(8601600) As String
             ' Must run before Init_Mesh3 clears ListBox1. Each listed code is blanked in
             ' gLoad_MeshData3, then the blanks are compacted out.
@@ -934,20 +934,20 @@ Public Class frm_SetupMesh3
             Next
 
             Try
-                wFileGribNo = 0
+                wMesh3Cnt = 0
                 For i = 0 To gLoad_MeshData3.Length - 1
                     strMesh1 = gLoad_MeshData3(i).Trim()
                     If strMesh1.Trim <> "" Then
-                        pMesh33_xArray(wFileGribNo) = strMesh1.Trim
-                        wFileGribNo = wFileGribNo + 1
+                        pMesh33_xArray(wMesh3Cnt) = strMesh1.Trim
+                        wMesh3Cnt = wMesh3Cnt + 1
                     End If
 
                 Next
             Catch ex As Exception
             End Try
             '
-            ReDim gLoad_MeshData3(wFileGribNo - 1)
-            For i = 0 To wFileGribNo - 1
+            ReDim gLoad_MeshData3(wMesh3Cnt - 1)
+            For i = 0 To wMesh3Cnt - 1
                 gLoad_MeshData3(i) = pMesh33_xArray(i)
             Next
             ReDim pMesh33_xArray(0)
@@ -1207,16 +1207,16 @@ Public Class frm_SetupMesh3
         ' shown.
         gOk_CancelFlag = True
         '
-        Dim wFileGribNo As Integer
+        Dim wMesh3Cnt As Integer
         Dim pMesh3_xArray(8601600) As String
         Dim strMesh As String, strMesh1 As String, strMesh2 As String, strMesh3 As String
-        wFileGribNo = 0
+        wMesh3Cnt = 0
         Try
             For i = 0 To gLoad_MeshData3.Length - 1
                 strMesh = gLoad_MeshData3(i).Trim()
                 If strMesh.Trim <> "" Then
-                    pMesh3_xArray(wFileGribNo) = strMesh.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
 
                 End If
             Next
@@ -1241,15 +1241,15 @@ Public Class frm_SetupMesh3
                 End If
 
                 If wResult = 0 Then
-                    pMesh3_xArray(wFileGribNo) = strMesh1.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh1.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
 
                 End If
             Next
 
             '
-            ReDim gLoad_MeshData3(wFileGribNo - 1)
-            For i = 0 To wFileGribNo - 1
+            ReDim gLoad_MeshData3(wMesh3Cnt - 1)
+            For i = 0 To wMesh3Cnt - 1
                 gLoad_MeshData3(i) = pMesh3_xArray(i).Trim
             Next
 
@@ -1258,7 +1258,7 @@ Public Class frm_SetupMesh3
             pMesh3_xArray = New String(8601600) {}
             ' Distinct first-order codes in first-seen order, found by linear search; "1234-5678"
             ' contributes "1234".
-            wFileGribNo = 0
+            wMesh3Cnt = 0
             For i = 0 To gLoad_MeshData3.Length - 1
                 strMesh = gLoad_MeshData3(i).Trim()
                 ' An entry shorter than four characters throws here. The Catch then skips the
@@ -1266,7 +1266,7 @@ Public Class frm_SetupMesh3
                 strMesh1 = strMesh.Substring(0, 4)
                 wResult = 0
 
-                For j = 0 To wFileGribNo - 1
+                For j = 0 To wMesh3Cnt - 1
                     If strMesh1.Trim = pMesh3_xArray(j) Then
                         wResult = 1
                         Exit For
@@ -1274,20 +1274,20 @@ Public Class frm_SetupMesh3
                 Next
 
                 If wResult = 0 Then
-                    pMesh3_xArray(wFileGribNo) = strMesh1.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh1.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
                 End If
 
             Next
 
-            ReDim gLoad_MeshData1(wFileGribNo - 1)
-            For i = 0 To wFileGribNo - 1
+            ReDim gLoad_MeshData1(wMesh3Cnt - 1)
+            For i = 0 To wMesh3Cnt - 1
                 gLoad_MeshData1(i) = pMesh3_xArray(i).Trim
             Next
             '================================================================
             '2次メッシュ番号の一覧を作る
             pMesh3_xArray = New String(8601600) {}
-            wFileGribNo = 0
+            wMesh3Cnt = 0
             For i = 0 To gLoad_MeshData3.Length - 1
                 strMesh = gLoad_MeshData3(i).Trim()
 
@@ -1299,7 +1299,7 @@ Public Class frm_SetupMesh3
                 strMesh3 = strMesh1.Trim() & "-" & strMesh2.Trim
                 wResult = 0
 
-                For j = 0 To wFileGribNo - 1
+                For j = 0 To wMesh3Cnt - 1
                     If strMesh3.Trim = pMesh3_xArray(j) Then
                         wResult = 1
                         Exit For
@@ -1307,13 +1307,13 @@ Public Class frm_SetupMesh3
                 Next
 
                 If wResult = 0 Then
-                    pMesh3_xArray(wFileGribNo) = strMesh3.Trim
-                    wFileGribNo = wFileGribNo + 1
+                    pMesh3_xArray(wMesh3Cnt) = strMesh3.Trim
+                    wMesh3Cnt = wMesh3Cnt + 1
                 End If
 
             Next
-            ReDim gLoad_MeshData2(wFileGribNo - 1)
-            For i = 0 To wFileGribNo - 1
+            ReDim gLoad_MeshData2(wMesh3Cnt - 1)
+            For i = 0 To wMesh3Cnt - 1
                 gLoad_MeshData2(i) = pMesh3_xArray(i).Trim
             Next
             ReDim pMesh3_xArray(0)
