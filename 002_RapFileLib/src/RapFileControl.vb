@@ -437,10 +437,7 @@ Public Class RapFileControl
         Dim vRapDataS() As String
         Dim vRapDataIdx As Long = 0
 
-        Dim vEncoding As Encoding
-        vEncoding = Encoding.GetEncoding(932)
-
-        vRapDataS = File.ReadAllLines(aFileName, vEncoding)
+        vRapDataS = File.ReadAllLines(aFileName, Encoding.GetEncoding(932))
         vRapDataIdx = 0
 
         Application.DoEvents()
@@ -3046,15 +3043,11 @@ Public Class RapFileControl
 
         Try
             '--- フォルダ直下のファイル検索
-            Directory.GetFiles(folder, searchPattern)
-
             Dim fileList As String() = Directory.GetFiles(folder, searchPattern)
             For Each vFile In fileList
 
                 ' 追加するファイルの拡張子が searchExt と一致しているか調べる
                 Dim cx As Integer = 0
-
-                Trim(vFile).IndexOf(searchExt)
 
                 i = Trim(vFile).ToUpper.IndexOf(searchExt)
                 If i > 0 Then cx = 1

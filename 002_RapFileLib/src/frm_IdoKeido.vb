@@ -446,7 +446,6 @@ Public Class frm_IdoKeido
     ''' <param name="aDAT5"></param>
     ''' <remarks></remarks>
     Private Sub Load_Table_Data(ByVal aDat2 As String, ByVal aDat3 As String, ByVal aDat4 As String, ByVal aDat5 As String)
-        Dim pFileFullName_Save As System.Text.Encoding
         Dim ii As Integer
         Dim pRet_Array() As String
         Dim pAll_Dat() As String
@@ -460,11 +459,9 @@ Public Class frm_IdoKeido
             '-------------------------------------------
             '保存するファイルを読み込む
             '-------------------------------------------
-            pFileFullName_Save = System.Text.Encoding.GetEncoding(932)
-
             ' Code page 932 (Shift_JIS) is used for both read and write. A missing or unreadable
             ' file throws here, the empty catch swallows it, and the grid starts without rows.
-            pRet_Array = System.IO.File.ReadAllLines(pSave_FilePath, pFileFullName_Save) '読み込み
+            pRet_Array = System.IO.File.ReadAllLines(pSave_FilePath, System.Text.Encoding.GetEncoding(932)) '読み込み
 
             pFindIdx = -1
             For ii = 0 To pRet_Array.Length - 1

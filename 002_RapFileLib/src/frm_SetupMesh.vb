@@ -8,7 +8,7 @@ Imports RapFileLib.modComParameter
 Public Class frm_SetupMesh
     Inherits System.Windows.Forms.Form
 
-    Private clsGribFile As New RapFileControl
+    Private clsRapFile As New RapFileControl
     '---------------------------------------------------------------
     'メッシュ設定変数
     '----------------------------------------------------------------
@@ -95,8 +95,7 @@ Public Class frm_SetupMesh
 
             ' Code page 932 (Shift_JIS) is used for every file this form reads and writes, so the
             ' saved CSV reads back with the same encoding.
-            Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            modComParameter.gDEF_Mesh1Code = System.IO.File.ReadAllLines(pLoad_FilePath, utf8Enc)
+            modComParameter.gDEF_Mesh1Code = System.IO.File.ReadAllLines(pLoad_FilePath, System.Text.Encoding.GetEncoding(932))
             ' Both arrays are indexed in step with gDEF_Mesh1Code. ReDim(Length) makes each of
             ' them one element longer than it.
             ReDim pMeshCodeOnOff(gDEF_Mesh1Code.Length)
@@ -180,13 +179,8 @@ Public Class frm_SetupMesh
         Dim  jj          As Integer
         Dim  IC          As Integer
         Dim  JC          As Integer
-        Dim  pay_N_Max   As Integer
-        Dim  pay_C_Max   As Integer
 
         iMesh_Type = cmbMeshType.SelectedIndex + 1
-
-        pay_N_Max = 3360
-        pay_C_Max = 2560
 
         n    = pDEF_MESH_TYPEDD1
         jj   = pDEF_MESH_TYPEDD1
@@ -209,11 +203,11 @@ Public Class frm_SetupMesh
 
         Try
             'TOP Y
-            Dim OneAreaIMax As Integer = CInt(Int(pay_C_Max / n))
-            If pay_C_Max Mod n > 0 Then OneAreaIMax += 1
+            Dim OneAreaIMax As Integer = CInt(Int(clsRapFile.gKeido_Cnt_MESH / n))
+            If clsRapFile.gKeido_Cnt_MESH Mod n > 0 Then OneAreaIMax += 1
             'TOP X
-            Dim OneAreaJMax As Integer = CInt(Int(pay_N_Max / jj))
-            If pay_N_Max Mod jj > 0 Then OneAreaJMax += 1
+            Dim OneAreaJMax As Integer = CInt(Int(clsRapFile.gIdo_Cnt_MESH / jj))
+            If clsRapFile.gIdo_Cnt_MESH Mod jj > 0 Then OneAreaJMax += 1
 
             Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
             g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
@@ -232,8 +226,8 @@ Public Class frm_SetupMesh
             ' Worked numbers: x_V = (150-118)/2560 = 0.0125 degrees per column and y_V =
             ' (20-48)/3360 ≈ -0.00833 per row. y_V is negative, so the latitude value falls as the
             ' row index grows. One 80-step block is 1.0 degree wide and 0.667 degree tall.
-            Dim y_V As Double = (y_max - y_min) / pay_N_Max
-            Dim x_V As Double = (x_max - x_min) / pay_C_Max
+            Dim y_V As Double = (y_max - y_min) / clsRapFile.gIdo_Cnt_MESH
+            Dim x_V As Double = (x_max - x_min) / clsRapFile.gKeido_Cnt_MESH
 
             Dim xd As Double = (PictureBox1.Image.Width - 40) / (x_max - x_min)
             Dim yd As Double = (PictureBox1.Image.Height + 10) / (y_max - y_min)
@@ -518,11 +512,6 @@ Public Class frm_SetupMesh
         Dim  jj          As Integer
         Dim  IC          As Integer
         Dim  JC          As Integer
-        Dim  pay_N_Max   As Integer
-        Dim  pay_C_Max   As Integer
-
-        pay_N_Max = 3360
-        pay_C_Max = 2560
 
         n  = pDEF_MESH_TYPEDD1
         jj = pDEF_MESH_TYPEDD1
@@ -531,11 +520,11 @@ Public Class frm_SetupMesh
         iMesh_Type = cmbMeshType.SelectedIndex + 1
 
         'TOP Y
-        Dim OneAreaIMax As Integer = CInt(Int(pay_C_Max / n))
-        If pay_C_Max Mod n > 0 Then OneAreaIMax += 1
+        Dim OneAreaIMax As Integer = CInt(Int(clsRapFile.gKeido_Cnt_MESH / n))
+        If clsRapFile.gKeido_Cnt_MESH Mod n > 0 Then OneAreaIMax += 1
         'TOP X
-        Dim OneAreaJMax As Integer = CInt(Int(pay_N_Max / jj))
-        If pay_N_Max Mod jj > 0 Then OneAreaJMax += 1
+        Dim OneAreaJMax As Integer = CInt(Int(clsRapFile.gIdo_Cnt_MESH / jj))
+        If clsRapFile.gIdo_Cnt_MESH Mod jj > 0 Then OneAreaJMax += 1
 
         Dim DefAdjX As Integer = -54 'X軸補正　デフォルト値
         Dim DefAdjY As Integer = -40 'Y軸補正 デフォルト値 
@@ -544,8 +533,8 @@ Public Class frm_SetupMesh
         Dim x_min As Double = 118       '経度最小値  
         Dim x_max As Double = 150       '経度最大値
 
-        Dim y_V As Double = (y_max - y_min) / pay_N_Max
-        Dim x_V As Double = (x_max - x_min) / pay_C_Max
+        Dim y_V As Double = (y_max - y_min) / clsRapFile.gIdo_Cnt_MESH
+        Dim x_V As Double = (x_max - x_min) / clsRapFile.gKeido_Cnt_MESH
 
         Dim xd As Double = (PictureBox1.Image.Width - 40) / (x_max - x_min)
         Dim yd As Double = (PictureBox1.Image.Height + 10) / (y_max - y_min)
@@ -722,8 +711,7 @@ Public Class frm_SetupMesh
             ' unreadable file leaves the selection as it was.
             Dim wFullCode(pMeshFullCode.Length - 1) As String
             Dim wOnOff(pMeshCodeOnOff.Length - 1) As Integer
-            Dim utf8Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim wLoad_Data() As String = System.IO.File.ReadAllLines(pMesh_CSV_File, utf8Enc)
+            Dim wLoad_Data() As String = System.IO.File.ReadAllLines(pMesh_CSV_File, System.Text.Encoding.GetEncoding(932))
             For ii As Integer = 0 To gDEF_Mesh1Code.Length - 1
                 For jj As Integer = 0 To wLoad_Data.Length - 1
                     ' Every line must be exactly four characters as read, without Trim, so a blank

@@ -4,12 +4,12 @@ Imports System.IO
 Imports System.Text
 Imports T4000U.clsComParameter
 Imports T4000U.clsLangEncoding
-Imports RapFileLib.clsRapFileControl
+Imports RapFileLib.RapFileControl
 Imports RapFileLib.clsRapControl_GPV
 Imports RapFileLib.clsRap_Records
 
 Public Class frm_SetupMesh2
-    Private clsGribFile As New RapFileControl
+    Private clsRapFile As New RapFileControl
     Private pDEF_MESH_FILE As String = "\DATA\PARAMETER_MESH.CSV"
     Private pLoad_FilePath2 As String = "C:\"
     Private pMesh_CSV_File2 As String = "\SAMPLE\SAMPLE_MESH_2.CSV"
@@ -544,8 +544,7 @@ Public Class frm_SetupMesh2
             Dim wOnOff(pDEF_PICBOX_MASU, pDEF_PICBOX_MASU) As Integer
 
             ' Code page 932 is Shift_JIS, the same encoding used when saving.
-            Dim tEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File2, tEnc)
+            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File2, System.Text.Encoding.GetEncoding(932))
 
             Dim i As Integer = 0
             Dim wMesh_No1 As String = ""

@@ -9,7 +9,7 @@ Imports System.Text
 Public Class frm_SetupMesh3
 
     'Grib Read Control
-    Private clsGribFile As New RapFileControl
+    Private clsRapFile As New RapFileControl
 
     '３次メッシュ範囲 ####9999
     Private pDEF_MESH_TYPEDD2 As Integer = 10
@@ -999,10 +999,9 @@ Public Class frm_SetupMesh3
             Dim wOnOff3(pDEF_PICBOX_MASU3, pDEF_PICBOX_MASU3) As Integer
 
             'Grid_DataをPictureBox上に設定する
-            Dim Enc = Encoding.GetEncoding(932)
             ' gLoad_MeshData3 is replaced only after every line has passed, so a rejected line
             ' leaves it as it was.
-            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File3, Enc)
+            Dim wLoad_Data() As String = File.ReadAllLines(pMesh_CSV_File3, Encoding.GetEncoding(932))
 
             Dim i As Integer
             Dim Mesh1 As Integer, Mesh2 As Integer

@@ -215,7 +215,7 @@ namespace GribCmd
 
             for (int i = 0; i < list.Count; i++)
             {
-                subFolders[i] = (String)list[i];
+                subFolders[i] = list[i];
 
                 Application.DoEvents();
             }

@@ -7,7 +7,6 @@ using System.Runtime.InteropServices;
 using System.Text;
 using System.Windows.Forms;
 using RapCmd.Properties;
-using GribCmd;
 
 namespace GribCmd
 {
