@@ -108,8 +108,8 @@ Partial Public Class frm_AreaSelect
         Dim strTemp6 As String
         Dim strTemp7 As String
         Dim strTemp8 As String
-        Dim strDIdo As String
-        Dim strDKeido As String
+        Dim strKeidoSt As String
+        Dim strKeidoEd As String
 
         '2020/10/22
         gDEF_MESH_TYPE = 0 '2020/10/22 0.5 = 0 1 = 1 2 = 2 3 = 3
@@ -248,8 +248,8 @@ Partial Public Class frm_AreaSelect
         strTemp6 = ""
         strTemp7 = ""
         strTemp8 = ""
-        strDIdo = ""
-        strDKeido = ""
+        strKeidoSt = ""
+        strKeidoEd = ""
 
         Call Me.IniFile.ReadIniSystem_Key(strTemp,
         strTemp1,
@@ -297,8 +297,8 @@ Partial Public Class frm_AreaSelect
                                         strTemp6,
                                         strTemp7,
                                         strTemp8,
-                                        strDIdo,
-                                        strDKeido)
+                                        strKeidoSt,
+                                        strKeidoEd)
 
         ' An empty stored value falls back to "80".
         txtDIdo.Text = strTemp.Trim()
@@ -379,8 +379,8 @@ Partial Public Class frm_AreaSelect
 
         ' The last two values read from the settings fill the txtKeido bounds, while strTemp and
         ' strTemp1 fill txtDIdo and txtDKeido. The argument order must match this mapping.
-        txtKeidoSt.Text = strDIdo.Trim()
-        txtKeidoEd.Text = strDKeido.Trim()
+        txtKeidoSt.Text = strKeidoSt.Trim()
+        txtKeidoEd.Text = strKeidoEd.Trim()
 
 
         If gVersion_Demo = True Then
